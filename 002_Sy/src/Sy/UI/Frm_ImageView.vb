@@ -1,0 +1,39 @@
+Namespace Sy.UI
+Public Class Frm_ImageView
+    Private image As Image
+    Private OwnerFrom As IWin32Window
+#Region "单例模式"
+    Private Shared _Instance As Frm_ImageView = New Frm_ImageView
+    Public Shared ReadOnly Property Instance As Frm_ImageView
+        Get
+            Return _Instance
+        End Get
+    End Property
+
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
+        Me.Close()
+    End Sub
+
+#End Region
+
+    Private Sub New()
+        InitializeComponent()
+    End Sub
+    ''' <summary>
+    ''' Only stores the picture and owner for the Load handler.
+    ''' </summary>
+    Public Overloads Sub Show(ByVal Owner As IWin32Window, ByVal image As Image)
+        Me.image = image
+        Me.OwnerFrom = Owner
+    End Sub
+    Private Sub Frm_ImageView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Myimg.Image = Me.image
+        ' Myimg auto-sizes to the picture, so the form takes the picture's natural size.
+        Me.Width = Myimg.Width
+        Me.Height = Myimg.Height
+        ' Caps the form at the primary screen's size.
+        Me.MaximumSize = New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
+        ShowDialog(Me.OwnerFrom)
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,39 @@
+Namespace Sy.UI
+Public Class MsgboxContent
+    Dim MovBoll As Boolean
+    Dim CurrY, MousY As Integer
+
+    Private Sub Msgbox_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+    End Sub
+
+    Private Sub Mypanel_Paint(sender As Object, e As PaintEventArgs)
+
+    End Sub
+
+    ''' <summary>
+    ''' Scrolls to the bottom so the newest item stays in view.
+    ''' </summary>
+    Private Sub Mypanel_ControlAdded(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
+        Mypanel.VerticalScroll.Value = Mypanel.VerticalScroll.Maximum
+    End Sub
+
+    ''' <summary>
+    ''' Every child must implement INF_Width, or the loop cast fails; each gets the control width
+    ''' less 108 pixels.
+    ''' </summary>
+    Private Sub Mypanel_Paint_1(sender As Object, e As EventArgs) Handles Mypanel.SizeChanged, Mypanel.Paint
+        Mypanel.PerformLayout()
+        For Each item As INF_Width In Mypanel.Controls
+            item.SetWidth(Me.Width - 108)
+        Next
+        Mypanel.ResumeLayout()
+    End Sub
+
+    Private Sub Mypanel_Paint_adfgh1(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
+        Dim sd As INF_Width = e.Control
+        sd.SetWidth(Me.Width - 108)
+
+    End Sub
+End Class
+End Namespace
