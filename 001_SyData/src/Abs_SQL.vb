@@ -259,7 +259,7 @@ Public MustInherit Class Abs_SQL
     ''' <param name="StrSQL"></param>
     ''' <returns></returns>
     Public Function DoInsert(conn As DbConnection, StrSQL As String) As DbDataReader
-        Throw New NotImplementedException("暂时用不到,以后用到再搞")
+        Return DoSelect(conn, StrSQL)
     End Function
 
     ''' <summary>
@@ -269,7 +269,7 @@ Public MustInherit Class Abs_SQL
     ''' <param name="StrSQL"></param>
     ''' <returns></returns>
     Public Function DoDelete(conn As DbConnection, StrSQL As String) As DbDataReader
-        Throw New NotImplementedException("暂时用不到,以后用到再搞")
+        Return DoSelect(conn, StrSQL)
     End Function
 
     ''' <summary>
@@ -279,7 +279,7 @@ Public MustInherit Class Abs_SQL
     ''' <param name="StrSQL"></param>
     ''' <returns></returns>
     Public Function DoUpdate(conn As DbConnection, StrSQL As String) As DbDataReader
-        Throw New NotImplementedException("暂时用不到,以后用到再搞")
+        Return DoSelect(conn, StrSQL)
     End Function
 
     ''' <summary>

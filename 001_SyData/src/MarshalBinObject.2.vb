@@ -1,5 +1,5 @@
 Public MustInherit Class MarshalBinObject(Of TMarshalBinObject As MarshalBinObject(Of TMarshalBinObject))
-    Inherits BinObject
+    Inherits MarshalBinObject
 
     ''' <summary>
     ''' Deserialize
@@ -16,7 +16,7 @@ Public MustInherit Class MarshalBinObject(Of TMarshalBinObject As MarshalBinObje
     ''' <param name="input"></param>
     ''' <returns></returns>
     Public Overloads Shared Function GetObject(input As String) As TMarshalBinObject
-        Return MarshalBinObject(Of TMarshalBinObject).GetObject(input)
+        Return Deserialize(Convert.FromBase64String(input))
     End Function
 
 End Class

@@ -3,7 +3,7 @@ Namespace Sy.UI
 ''' <summary>
 ''' Unlike AdapteData, this handler also receives the target control.
 ''' </summary>
-Public Delegate Sub AdapteHandle(ByVal Control As Control, ByVal Data As Object)
+Public Delegate Sub AdapteHandle(ByVal Control As System.Windows.Forms.Control, ByVal Data As Object)
 Public Interface INF_DataAdapte
 
     Sub AdapteData(Data As Object)

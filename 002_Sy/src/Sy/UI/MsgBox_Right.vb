@@ -12,8 +12,8 @@ Public Class Msgbox_right
             Me.MinimumSize = New Size(Content.Width + 87, 0)
         End If
     End Sub
-    Private Sub Pic_Click(sender As Object, e As EventArgs)
-        Form.Frm_ImageView.Show(Me, Pic.Image)
+    Private Sub Pic_Click(sender As Object, e As EventArgs) Handles Pic.Click
+        Frm_ImageView.Instance.Show(Me, Pic.Image)
     End Sub
 
     Private Sub Msgbox_right_Load(sender As Object, e As EventArgs) Handles MyBase.Load

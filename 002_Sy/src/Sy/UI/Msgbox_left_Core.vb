@@ -16,7 +16,7 @@ Partial Public Class Msgbox_left
 #End Region
 #Region "放大图片"
     Private Sub Pic_Click(sender As Object, e As EventArgs) Handles Pic.Click
-        Form.Frm_ImageView.Show(Me, Pic.Image)
+        Frm_ImageView.Instance.Show(Me, Pic.Image)
     End Sub
 #End Region
 

@@ -232,4 +232,5 @@ Public Class AdapterUIEventArgs
     ''' </summary>
     Public TotalCount As Integer = -1
 End Class
+Public Delegate Sub AdapterUIEventHandler(sender As Object, e As AdapterUIEventArgs)
 End Namespace

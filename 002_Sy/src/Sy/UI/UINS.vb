@@ -5,7 +5,7 @@ Namespace Sy.UI
     ''' UI组件基类，通过IsRunMode标记是否处于运行模式
     ''' </summary>
     Public Class ComponentBase
-        Inherits Component
+        Inherits System.ComponentModel.Component
         ''' <summary>
         ''' Stays False until SetRunMode is called.
         ''' </summary>
@@ -21,7 +21,7 @@ Namespace Sy.UI
     ''' 标题栏基类，处理标题栏双击以及最小化、最大化、关闭按钮的点击。
     ''' </summary>
     Public Class BaseTitleBar
-        Inherits UserControl
+        Inherits System.Windows.Forms.UserControl
         Public Event ClickClose As FormClosingEventHandler
         Public Event ClickMin As EventHandler
         '切换最大化或正常状态之后
@@ -71,7 +71,7 @@ Namespace Sy.UI
                 RaiseEvent ClickClose(sender, e)
             End If
             If e.Cancel Then Exit Sub
-            Dim Main As Form = Me.ParentForm
+            Dim Main As System.Windows.Forms.Form = Me.ParentForm
             '结束所有程序
             If Me.ParentForm.Owner Is Nothing Then
                 Environment.Exit(0)
@@ -86,7 +86,7 @@ Namespace Sy.UI
             End If
         End Sub
         Protected Friend Sub Me_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
-            Dim frm As Form = Me.FindForm
+            Dim frm As System.Windows.Forms.Form = Me.FindForm
             ' Double-clicking only toggles the window state when the form offers a maximize box.
             If Not frm.MaximizeBox Then Exit Sub
             Dim ce As New System.ComponentModel.CancelEventArgs()

@@ -30,9 +30,9 @@ Partial Class IconTitleBar
         Me.Pic_Max = New Lanriren.UI.Control.PictureBox()
         Me.Pic_Min = New Lanriren.UI.Control.PictureBox()
         Me.Pic_Close = New Lanriren.UI.Control.PictureBox()
-        Me.FormDrag1 = New Lanriren.UI.Component.FormDrag(Me.components)
-        Me.FormDrag2 = New Lanriren.UI.Component.FormDrag(Me.components)
-        Me.FormDrag3 = New Lanriren.UI.Component.FormDrag(Me.components)
+        Me.FormDrag1 = New Sy.UI.Component.FormDrag(Me.components)
+        Me.FormDrag2 = New Sy.UI.Component.FormDrag(Me.components)
+        Me.FormDrag3 = New Sy.UI.Component.FormDrag(Me.components)
         CType(Me.Pic_Logo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Pic_Max, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Pic_Min, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -156,9 +156,9 @@ Partial Class IconTitleBar
     End Sub
 
     Friend WithEvents Lab_Title As System.Windows.Forms.Label
-    Friend WithEvents FormDrag1 As Lanriren.UI.Component.FormDrag
-    Friend WithEvents FormDrag2 As Lanriren.UI.Component.FormDrag
-    Friend WithEvents FormDrag3 As Lanriren.UI.Component.FormDrag
+    Friend WithEvents FormDrag1 As Sy.UI.Component.FormDrag
+    Friend WithEvents FormDrag2 As Sy.UI.Component.FormDrag
+    Friend WithEvents FormDrag3 As Sy.UI.Component.FormDrag
     Private WithEvents Pic_Close As Lanriren.UI.Control.PictureBox
     Private WithEvents Pic_Logo As System.Windows.Forms.PictureBox
     Private WithEvents Pic_Min As Lanriren.UI.Control.PictureBox

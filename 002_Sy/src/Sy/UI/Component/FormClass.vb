@@ -55,12 +55,12 @@ Public Class FormClass
 
     Const GCL_STYLE = -26
     Const CS_DROPSHADOW = &H20000
-    Private _Control As Form
-    Public Property Control() As Form
+    Private _Control As System.Windows.Forms.Form
+    Public Property Control() As System.Windows.Forms.Form
         Get
             Return _Control
         End Get
-        Set(ByVal v As Form)
+        Set(ByVal v As System.Windows.Forms.Form)
             _Control = v
             If _Control IsNot Nothing Then
                 ' The stored flag is written again when the form loads, so a value set before then

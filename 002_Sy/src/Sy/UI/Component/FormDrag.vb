@@ -53,9 +53,9 @@ Public Class FormDrag
     Private Const WM_SYSCOMMAND As Integer = &H112
     Private Const SC_DRAGMOVE As Integer = &HF012
     Private m_ptDragStart As Point = New Point(0, 0)
-    Private WithEvents _Control As Control
-    Public Property Control As Control
-        Set(ByVal value As Control)
+    Private WithEvents _Control As System.Windows.Forms.Control
+    Public Property Control As System.Windows.Forms.Control
+        Set(ByVal value As System.Windows.Forms.Control)
             If Me._Control IsNot Nothing Then
                 ' Detach from the previous control first so it stops moving the form.
                 RemoveHandler Me._Control.MouseMove, AddressOf MouseMove

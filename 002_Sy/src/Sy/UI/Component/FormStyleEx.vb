@@ -64,12 +64,12 @@ Public Class FormStyleEx
     Const WS_EX_CLIENTEDGE = &H200&
     Const WS_EX_WINDOWEDGE = &H100&
     Const WS_EX_STATICEDGE = &H20000&
-    Private _Control As Form
-    Public Property Control() As Form
+    Private _Control As System.Windows.Forms.Form
+    Public Property Control() As System.Windows.Forms.Form
         Get
             Return _Control
         End Get
-        Set(ByVal v As Form)
+        Set(ByVal v As System.Windows.Forms.Form)
             _Control = v
             If _Control IsNot Nothing Then
                 ' All five stored flags are written again when the form loads, so values set

@@ -52,31 +52,31 @@ Public Class ListViewAdapter
 
 #Region "可操作的控件"
     <Description("勾选一个以上的时候可用")>
-    Public Property Button_Delete As Control
+    Public Property Button_Delete As System.Windows.Forms.Control
     <Description("勾选一个以上的时候可用")>
-    Public Property Button_CheckSome_A As Control
+    Public Property Button_CheckSome_A As System.Windows.Forms.Control
     <Description("勾选一个以上的时候可用")>
-    Public Property Button_CheckSome_B As Control
+    Public Property Button_CheckSome_B As System.Windows.Forms.Control
     <Description("勾选一个以上的时候可用")>
-    Public Property Button_CheckSome_C As Control
+    Public Property Button_CheckSome_C As System.Windows.Forms.Control
     <Description("勾选一个以上的时候可用")>
-    Public Property Button_DeleteAll As Control
+    Public Property Button_DeleteAll As System.Windows.Forms.Control
     <Description("item数量大于0个的时候可用")>
-    Public Property Button_HaveItem_A As Control
+    Public Property Button_HaveItem_A As System.Windows.Forms.Control
     <Description("item数量大于0个的时候可用")>
-    Public Property Button_HaveItem_B As Control
+    Public Property Button_HaveItem_B As System.Windows.Forms.Control
     <Description("item数量大于0个的时候可用")>
-    Public Property Button_HaveItem_C As Control
+    Public Property Button_HaveItem_C As System.Windows.Forms.Control
     <Description("任何时候都亮起")>
-    Public Property Button_Add As Control
+    Public Property Button_Add As System.Windows.Forms.Control
     <Description("仅有一个选中的时候可用")>
-    Public Property Button_Edit As Control
+    Public Property Button_Edit As System.Windows.Forms.Control
     <Description("仅有一个选中的时候可用")>
-    Public Property Button_SelectOne_A As Control
+    Public Property Button_SelectOne_A As System.Windows.Forms.Control
     <Description("仅有一个选中的时候可用")>
-    Public Property Button_SelectOne_B As Control
+    Public Property Button_SelectOne_B As System.Windows.Forms.Control
     <Description("仅有一个选中的时候可用")>
-    Public Property Button_SelectOne_C As Control
+    Public Property Button_SelectOne_C As System.Windows.Forms.Control
 #End Region
 #Region "ListView 自身控制"
     Private WithEvents MListView As ListView

@@ -6,7 +6,7 @@ Namespace Sy.UI.Component
     ''' 窗体最小化按钮组件，把需要点击的控件关联到Button属性上，则自动处理点击事件
     ''' </summary>
     Public Class MinButton
-        Inherits Component
+        Inherits System.ComponentModel.Component
 #Region " 组件设计器生成的代码 "
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -64,24 +64,24 @@ Namespace Sy.UI.Component
         ''' <summary>
         ''' 使用多个窗体时，勿重复关联控件，否则可能会有影响
         ''' </summary>
-        WithEvents MButton As Control
+        WithEvents MButton As System.Windows.Forms.Control
         ''' <summary>
         ''' The form is looked up once on first use. Pointing Button at a control on another form
         ''' later still minimizes the first form.
         ''' </summary>
-        Private _Form As Form
-        Public Property Button() As Control
+        Private _Form As System.Windows.Forms.Form
+        Public Property Button() As System.Windows.Forms.Control
             Get
                 Return MButton
             End Get
-            Set(ByVal b As Control)
+            Set(ByVal b As System.Windows.Forms.Control)
                 ' MButton is WithEvents, so this assignment moves the Click handler to the new
                 ' control. Setting Nothing stops click handling.
                 MButton = b
             End Set
         End Property
 
-        Private ReadOnly Property Form() As Form
+        Private ReadOnly Property Form() As System.Windows.Forms.Form
             Get
                 If _Form Is Nothing Then
                     ' If FindForm returns Nothing, _Form stays empty and the lookup is tried again
@@ -119,7 +119,7 @@ Namespace Sy.UI.Component
     ''' </summary>
     <DefaultEvent("DragDropCompleted")> _
     Public Class DragDrop
-        Inherits Component
+        Inherits System.ComponentModel.Component
 #Region " 组件设计器生成的代码 "
 
         <System.Diagnostics.DebuggerNonUserCode()> _

@@ -284,36 +284,36 @@ Namespace Sy.UI.Control
                 End Sub
 
                 ' Size of this structure, in bytes.
-                <EnumExtension.Description("Size of this structure, in bytes.")> _
+                <System.ComponentModel.Description("Size of this structure, in bytes.")> _
                 Public cbSize As UInteger
                 ' Mask that specifies which members of the structure are valid input. One or more of the following values:
-                <EnumExtension.Description("Mask that specifies which members of the structure are valid input. One or more of the following values:LVGF_NONE No other items are valid.")> _
+                <System.ComponentModel.Description("Mask that specifies which members of the structure are valid input. One or more of the following values:LVGF_NONE No other items are valid.")> _
                 Public mask As NativeMethods.LVGROUPMask
                 ' Pointer to a null-terminated string that contains the header text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the header text.
-                <EnumExtension.Description("Pointer to a null-terminated string that contains the header text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the header text.")> _
+                <System.ComponentModel.Description("Pointer to a null-terminated string that contains the header text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the header text.")> _
                 Public pszHeader As IntPtr
                 ' Size in TCHARs of the buffer pointed to by the pszHeader member. If the structure is not receiving information about a group, this member is ignored.
-                <EnumExtension.Description("Size in TCHARs of the buffer pointed to by the pszHeader member. If the structure is not receiving information about a group, this member is ignored.")> _
+                <System.ComponentModel.Description("Size in TCHARs of the buffer pointed to by the pszHeader member. If the structure is not receiving information about a group, this member is ignored.")> _
                 Public cchHeader As Integer ' size in characters/TCHAR, not in bytes
                 ' Pointer to a null-terminated string that contains the footer text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the footer text
-                <EnumExtension.Description("Pointer to a null-terminated string that contains the footer text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the footer text.")> _
+                <System.ComponentModel.Description("Pointer to a null-terminated string that contains the footer text when item information is being set. If group information is being retrieved, this member specifies the address of the buffer that receives the footer text.")> _
                 Public pszFooter As IntPtr
                 ' Size in TCHARs of the buffer pointed to by the pszFooter member. If the structure is not receiving information about a group, this member is ignored. 
-                <EnumExtension.Description("Size in TCHARs of the buffer pointed to by the pszFooter member. If the structure is not receiving information about a group, this member is ignored.")> _
+                <System.ComponentModel.Description("Size in TCHARs of the buffer pointed to by the pszFooter member. If the structure is not receiving information about a group, this member is ignored.")> _
                 Public cchFooter As Integer ' size in characters/TCHAR, not in bytes
                 ' ID of the group. 
-                <EnumExtension.Description("ID of the group.")> _
+                <System.ComponentModel.Description("ID of the group.")> _
                 Public iGroupId As Integer
                 ' Mask used with LVM_GETGROUPINFO (Microsoft Windows XP and Windows Vista) and LVM_SETGROUPINFO (Windows Vista only) to specify which flags in the state value are being retrieved or set.
-                <EnumExtension.Description("Mask used with LVM_GETGROUPINFO (Microsoft Windows XP and Windows Vista) and LVM_SETGROUPINFO (Windows Vista only) to specify which flags in the state value are being retrieved or set.")> _
+                <System.ComponentModel.Description("Mask used with LVM_GETGROUPINFO (Microsoft Windows XP and Windows Vista) and LVM_SETGROUPINFO (Windows Vista only) to specify which flags in the state value are being retrieved or set.")> _
                 Public stateMask As UInteger
                 ' Flag that can have one of the following values:
                 'LVGS_NORMAL Groups are expanded, the group name is displayed, and all items in the group are displayed. 
-                <EnumExtension.Description("Flag that can have one of the following values:LVGS_NORMAL Groups are expanded, the group name is displayed, and all items in the group are displayed.")> _
+                <System.ComponentModel.Description("Flag that can have one of the following values:LVGS_NORMAL Groups are expanded, the group name is displayed, and all items in the group are displayed.")> _
                 Public state As UInteger
                 ' Indicates the alignment of the header or footer text for the group. It can have one or more of the following values. Use one of the header flags. Footer flags are optional. 
                 '           Windows XP: Footer flags are reserved. LVGA_FOOTER_CENTER Reserved 
-                <EnumExtension.Description("Indicates the alignment of the header or footer text for the group. It can have one or more of the following values. Use one of the header flags. Footer flags are optional. Windows XP: Footer flags are reserved.LVGA_FOOTER_CENTERReserved.")> _
+                <System.ComponentModel.Description("Indicates the alignment of the header or footer text for the group. It can have one or more of the following values. Use one of the header flags. Footer flags are optional. Windows XP: Footer flags are reserved.LVGA_FOOTER_CENTERReserved.")> _
                 Public uAlign As UInteger
                 Public Overrides Function ToString() As String
                     Return "LVGROUP: header = " & Me.pszHeader.ToString() & ", iGroupId = " + Me.iGroupId.ToString(System.Globalization.CultureInfo.InvariantCulture)

@@ -29,7 +29,7 @@ Partial Class MsgBox_DblButton
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Btn_A = New System.Windows.Forms.Button()
         Me.Btn_B = New System.Windows.Forms.Button()
-        Me.PictureBox2 = New Sy.UI.Control.PictureBox()
+        Me.PictureBox2 = New Lanriren.UI.Control.PictureBox()
         Me.FormDrag1 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag2 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag3 = New Sy.UI.Component.FormDrag(Me.components)
@@ -108,7 +108,7 @@ Partial Class MsgBox_DblButton
         Me.PictureBox2.LinkPanelTag = ""
         Me.PictureBox2.LinkPanelVisible = False
         Me.PictureBox2.Location = New System.Drawing.Point(316, 4)
-        Me.PictureBox2.Mode = Sy.UI.Control.PictureBox.Enum_Mode.None
+        Me.PictureBox2.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(20, 20)
         Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -155,7 +155,7 @@ Partial Class MsgBox_DblButton
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Btn_A As System.Windows.Forms.Button
-    Friend WithEvents PictureBox2 As Sy.UI.Control.PictureBox
+    Friend WithEvents PictureBox2 As Lanriren.UI.Control.PictureBox
     Friend WithEvents FormDrag1 As Sy.UI.Component.FormDrag
     Friend WithEvents FormDrag2 As Sy.UI.Component.FormDrag
     Friend WithEvents FormDrag3 As Sy.UI.Component.FormDrag

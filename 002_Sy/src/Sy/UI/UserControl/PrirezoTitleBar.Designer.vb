@@ -1,7 +1,7 @@
 Namespace Sy.UI.UserControl
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class PrirezoTitleBar
-    Inherits Sy.UI.UserControl.BaseTitleBar
+    Inherits Sy.UI.BaseTitleBar
 
     'UserControl 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -26,9 +26,9 @@ Partial Class PrirezoTitleBar
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(PrirezoTitleBar))
         Me.Lab_Title = New System.Windows.Forms.Label()
-        Me.Pic_Max = New Sy.UI.Control.PictureBox()
-        Me.Pic_Min = New Sy.UI.Control.PictureBox()
-        Me.Pic_Close = New Sy.UI.Control.PictureBox()
+        Me.Pic_Max = New Lanriren.UI.Control.PictureBox()
+        Me.Pic_Min = New Lanriren.UI.Control.PictureBox()
+        Me.Pic_Close = New Lanriren.UI.Control.PictureBox()
         Me.Drag_Title = New Sy.UI.Component.FormDrag(Me.components)
         Me.Drag_Label = New Sy.UI.Component.FormDrag(Me.components)
         Me.Drag = New Sy.UI.Component.FormDrag(Me.components)
@@ -61,7 +61,7 @@ Partial Class PrirezoTitleBar
         Me.Pic_Max.LinkPanelTag = ""
         Me.Pic_Max.LinkPanelVisible = False
         Me.Pic_Max.Location = New System.Drawing.Point(244, 0)
-        Me.Pic_Max.Mode = Sy.UI.Control.PictureBox.Enum_Mode.None
+        Me.Pic_Max.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Max.Name = "Pic_Max"
         Me.Pic_Max.Size = New System.Drawing.Size(20, 23)
         Me.Pic_Max.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -80,7 +80,7 @@ Partial Class PrirezoTitleBar
         Me.Pic_Min.LinkPanelTag = ""
         Me.Pic_Min.LinkPanelVisible = False
         Me.Pic_Min.Location = New System.Drawing.Point(221, 0)
-        Me.Pic_Min.Mode = Sy.UI.Control.PictureBox.Enum_Mode.None
+        Me.Pic_Min.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Min.Name = "Pic_Min"
         Me.Pic_Min.Size = New System.Drawing.Size(20, 23)
         Me.Pic_Min.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -98,7 +98,7 @@ Partial Class PrirezoTitleBar
         Me.Pic_Close.LinkPanelTag = ""
         Me.Pic_Close.LinkPanelVisible = False
         Me.Pic_Close.Location = New System.Drawing.Point(267, 0)
-        Me.Pic_Close.Mode = Sy.UI.Control.PictureBox.Enum_Mode.None
+        Me.Pic_Close.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Close.Name = "Pic_Close"
         Me.Pic_Close.Size = New System.Drawing.Size(25, 23)
         Me.Pic_Close.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -148,9 +148,9 @@ Partial Class PrirezoTitleBar
     Public WithEvents Drag_Title As Sy.UI.Component.FormDrag
     Public WithEvents Drag_Label As Sy.UI.Component.FormDrag
     Public WithEvents Drag As Sy.UI.Component.FormDrag
-    Private WithEvents Pic_Close As Sy.UI.Control.PictureBox
-    Private WithEvents Pic_Min As Sy.UI.Control.PictureBox
-    Private WithEvents Pic_Max As Sy.UI.Control.PictureBox
+    Private WithEvents Pic_Close As Lanriren.UI.Control.PictureBox
+    Private WithEvents Pic_Min As Lanriren.UI.Control.PictureBox
+    Private WithEvents Pic_Max As Lanriren.UI.Control.PictureBox
 
 End Class
 End Namespace

@@ -6,7 +6,7 @@ Imports Sy.UI.Component
 Namespace Sy.UI.UserControl
 <DefaultEvent("ClickClose")>
 Public Class PrirezoTitleBar
-    Inherits Sy.UI.UserControl.BaseTitleBar
+    Inherits Sy.UI.BaseTitleBar
     Private _SoftName As String = "SoftName"
     Private _Description As String = "Desc"
 #Region "初始化标题栏"
@@ -41,19 +41,19 @@ Public Class PrirezoTitleBar
 #End Region
 #Region "标题栏控件"
     <Browsable(True), Category("Control")>
-    Public ReadOnly Property Ctl_Close As Sy.UI.Control.PictureBox
+    Public ReadOnly Property Ctl_Close As Lanriren.UI.Control.PictureBox
         Get
             Return Pic_Close
         End Get
     End Property
     <Browsable(True), Category("Control")>
-    Public ReadOnly Property Ctl_Min As Sy.UI.Control.PictureBox
+    Public ReadOnly Property Ctl_Min As Lanriren.UI.Control.PictureBox
         Get
             Return Pic_Min
         End Get
     End Property
     <Browsable(True), Category("Control")>
-    Public ReadOnly Property Ctl_Max As Sy.UI.Control.PictureBox
+    Public ReadOnly Property Ctl_Max As Lanriren.UI.Control.PictureBox
         Get
             Return Pic_Max
         End Get

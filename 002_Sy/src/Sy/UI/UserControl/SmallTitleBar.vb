@@ -47,7 +47,7 @@ Public Partial Class SmallTitleBar
 
     <System.ComponentModel.Browsable(True)>
     <System.ComponentModel.Category("Control")>
-    ReadOnly Property Ctl_Close As Sy.UI.Control.PictureBox
+    ReadOnly Property Ctl_Close As Lanriren.UI.Control.PictureBox
         Get
 
             Return Pic_Close

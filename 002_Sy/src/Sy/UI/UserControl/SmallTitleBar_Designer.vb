@@ -25,7 +25,7 @@ Partial Class SmallTitleBar
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Me.Lab_Title = New System.Windows.Forms.Label
-        Me.Pic_Close = New Sy.UI.Control.PictureBox
+        Me.Pic_Close = New Lanriren.UI.Control.PictureBox
         Me.FormDrag1 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag2 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag3 = New Sy.UI.Component.FormDrag(Me.components)
@@ -56,7 +56,7 @@ Partial Class SmallTitleBar
         Me.Pic_Close.LinkPanelTag = ""
         Me.Pic_Close.LinkPanelVisible = False
         Me.Pic_Close.Location = New System.Drawing.Point(181, 0)
-        Me.Pic_Close.Mode = Sy.UI.Control.PictureBox.Enum_Mode.None
+        Me.Pic_Close.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Close.Name = "Pic_Close"
         Me.Pic_Close.Size = New System.Drawing.Size(29, 35)
         Me.Pic_Close.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -108,7 +108,7 @@ Partial Class SmallTitleBar
     ''' <summary>
     ''' The close button is Private; outside code reaches it only through the read-only Ctl_Close.
     ''' </summary>
-    Private WithEvents Pic_Close As Sy.UI.Control.PictureBox
+    Private WithEvents Pic_Close As Lanriren.UI.Control.PictureBox
 
 End Class
 End Namespace

@@ -2,7 +2,7 @@ Imports Sy.UI.Control
 Namespace Sy.UI.UserControl
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class TitleBar
-    Inherits Sy.UI.UserControl.BaseTitleBar
+    Inherits Sy.UI.BaseTitleBar
 
     'UserControl 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -26,9 +26,9 @@ Partial Class TitleBar
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.Lab_Title = New System.Windows.Forms.Label()
-        Me.Pic_Max = New PictureBox()
-        Me.Pic_Min = New PictureBox()
-        Me.Pic_Close = New PictureBox()
+        Me.Pic_Max = New Lanriren.UI.Control.PictureBox()
+        Me.Pic_Min = New Lanriren.UI.Control.PictureBox()
+        Me.Pic_Close = New Lanriren.UI.Control.PictureBox()
         Me.FormDrag1 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag2 = New Sy.UI.Component.FormDrag(Me.components)
         Me.FormDrag3 = New Sy.UI.Component.FormDrag(Me.components)
@@ -61,7 +61,7 @@ Partial Class TitleBar
         Me.Pic_Max.LinkPanelTag = ""
         Me.Pic_Max.LinkPanelVisible = False
         Me.Pic_Max.Location = New System.Drawing.Point(210, 0)
-        Me.Pic_Max.Mode = PictureBox.Enum_Mode.None
+        Me.Pic_Max.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Max.Name = "Pic_Max"
         Me.Pic_Max.Size = New System.Drawing.Size(35, 35)
         Me.Pic_Max.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -80,7 +80,7 @@ Partial Class TitleBar
         Me.Pic_Min.LinkPanelTag = ""
         Me.Pic_Min.LinkPanelVisible = False
         Me.Pic_Min.Location = New System.Drawing.Point(169, 0)
-        Me.Pic_Min.Mode = PictureBox.Enum_Mode.None
+        Me.Pic_Min.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Min.Name = "Pic_Min"
         Me.Pic_Min.Size = New System.Drawing.Size(35, 35)
         Me.Pic_Min.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -98,7 +98,7 @@ Partial Class TitleBar
         Me.Pic_Close.LinkPanelTag = ""
         Me.Pic_Close.LinkPanelVisible = False
         Me.Pic_Close.Location = New System.Drawing.Point(251, 0)
-        Me.Pic_Close.Mode = PictureBox.Enum_Mode.None
+        Me.Pic_Close.Mode = Lanriren.UI.Control.PictureBox.Enum_Mode.None
         Me.Pic_Close.Name = "Pic_Close"
         Me.Pic_Close.Size = New System.Drawing.Size(35, 35)
         Me.Pic_Close.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
@@ -146,8 +146,8 @@ Partial Class TitleBar
     Friend WithEvents FormDrag1 As Sy.UI.Component.FormDrag
     Friend WithEvents FormDrag2 As Sy.UI.Component.FormDrag
     Friend WithEvents FormDrag3 As Sy.UI.Component.FormDrag
-    Private WithEvents Pic_Close As PictureBox
-    Private WithEvents Pic_Min As PictureBox
-    Private WithEvents Pic_Max As PictureBox
+    Private WithEvents Pic_Close As Lanriren.UI.Control.PictureBox
+    Private WithEvents Pic_Min As Lanriren.UI.Control.PictureBox
+    Private WithEvents Pic_Max As Lanriren.UI.Control.PictureBox
 End Class
 End Namespace

@@ -50,7 +50,7 @@ Partial Public Class TitleBar
     ''' <returns></returns>
     <Browsable(True)>
     <Category("Control")>
-    Public ReadOnly Property Ctl_Close As Sy.UI.Control.PictureBox
+    Public ReadOnly Property Ctl_Close As Lanriren.UI.Control.PictureBox
         Get
             Return Pic_Close
         End Get
@@ -61,7 +61,7 @@ Partial Public Class TitleBar
     ''' <returns></returns>
     <Browsable(True)>
     <Category("Control")>
-    Public ReadOnly Property Ctl_Min As Sy.UI.Control.PictureBox
+    Public ReadOnly Property Ctl_Min As Lanriren.UI.Control.PictureBox
         Get
             Return Pic_Min
         End Get
@@ -94,7 +94,7 @@ Partial Public Class TitleBar
         Pic_Close.Left = Start_Left
         Start_Left -= Margin
         ''最大化按钮
-        Dim frm As Form
+        Dim frm As System.Windows.Forms.Form
         frm = Me.FindForm
         ' The maximize and minimize buttons follow the hosting form's MaximizeBox and MinimizeBox
         ' settings. A hidden button takes no space.
