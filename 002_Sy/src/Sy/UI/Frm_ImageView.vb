@@ -20,13 +20,14 @@ Public Class Frm_ImageView
         InitializeComponent()
     End Sub
     ''' <summary>
-    ''' Only stores the picture and owner for the Load handler.
+    ''' Stores the picture and owner, then shows the viewer modally at the picture's size.
     ''' </summary>
     Public Overloads Sub Show(ByVal Owner As IWin32Window, ByVal image As Image)
         Me.image = image
         Me.OwnerFrom = Owner
+        Frm_ImageView_Load(Me, EventArgs.Empty)
     End Sub
-    Private Sub Frm_ImageView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_ImageView_Load(sender As Object, e As EventArgs)
         Myimg.Image = Me.image
         ' Myimg auto-sizes to the picture, so the form takes the picture's natural size.
         Me.Width = Myimg.Width

@@ -13,7 +13,10 @@ Namespace Sy.UI.Control
 		''' </summary>
 		Private _ProgressColumnIndex As Integer = -1
 
-		Private Declare Unicode Function SetWindowTheme Lib "uxtheme" (ByVal hWnd As IntPtr, ByVal pszSubAppName As String, ByVal pszSubIdList As String) As Integer
+		' A DllImport passes Nothing as a null string; Mono cannot marshal Nothing through a Declare.
+		<Runtime.InteropServices.DllImport("uxtheme", CharSet:=Runtime.InteropServices.CharSet.Unicode)>
+		Private Shared Function SetWindowTheme(ByVal hWnd As IntPtr, ByVal pszSubAppName As String, ByVal pszSubIdList As String) As Integer
+		End Function
 		''' <summary>
 		''' The theme can only be applied once a handle exists, and it is applied again whenever the
 		''' handle is recreated.
