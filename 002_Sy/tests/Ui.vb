@@ -29,11 +29,39 @@ Public Module Ui
         Tm.Start()
     End Sub
 
+    ''' <summary>A designer's WithEvents member (a property) or a plain field.</summary>
     Public Function Field(Of T)(Owner As Object, Name As String) As T
-        Return CType(Owner.GetType().GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(Owner), T)
+        Dim Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance
+        Dim P = Owner.GetType().GetProperty(Name, Flags)
+        If P IsNot Nothing Then Return CType(P.GetValue(Owner), T)
+        Return CType(Owner.GetType().GetField(Name, Flags).GetValue(Owner), T)
     End Function
 
     Public Sub Click(Ctl As System.Windows.Forms.Control)
         Ctl.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl, {EventArgs.Empty})
     End Sub
+End Module
+
+Public Module Screen
+    ''' <summary>What the control shows on the X display, read back from the screen.</summary>
+    Public Function Capture(Ctl As System.Windows.Forms.Control) As Bitmap
+        Pump()
+        Dim Origin = Ctl.PointToScreen(Point.Empty)
+        Dim Shot As New Bitmap(Ctl.ClientSize.Width, Ctl.ClientSize.Height)
+        Using g = Graphics.FromImage(Shot)
+            g.CopyFromScreen(Origin, Point.Empty, Shot.Size)
+        End Using
+        Return Shot
+    End Function
+
+    Public Function CountNear(Shot As Bitmap, C As Color) As Integer
+        Dim N = 0
+        For x = 0 To Shot.Width - 1
+            For y = 0 To Shot.Height - 1
+                Dim P = Shot.GetPixel(x, y)
+                If Math.Abs(CInt(P.R) - C.R) + Math.Abs(CInt(P.G) - C.G) + Math.Abs(CInt(P.B) - C.B) < 30 Then N += 1
+            Next
+        Next
+        Return N
+    End Function
 End Module

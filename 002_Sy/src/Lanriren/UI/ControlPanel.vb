@@ -56,27 +56,26 @@ Public Class ControlPanel
         ' from item 0, which happens only while the data count is still below the pool size.
         If Me.VisibleCount = DataVisibleCount Then
             '可用控件片段递增后赋值 更新数据和Top
+            ' The ring turns by the rows scrolled, so CurItor is the control of item CurIndex.
+            Me.CurItor = ((Me.CurItor + CurIndex - Me.LastIndex) Mod Me.ArrayControl.Length + Me.ArrayControl.Length) Mod Me.ArrayControl.Length
             For Idx As Integer = 0 To Me.ArrayControl.Length - 1
                 '0 1 2 : 0  1  2
                 '1 2 0 : 3 -1 -1
                 '2 0 1 : -2 3 -1
                 Dim CurControl As System.Windows.Forms.Control = Me.ArrayControl(Me.CurItor)
-                If Idx < CurAmount Then
+                ' The control after the last item lies below the panel, since the bar stops there.
+                If CurIndex + Idx < DataCount Then
                     Dim CurData As Object = Me.Data.Item(CurIndex + Idx) '获取数据 并赋值 修改位置
                     If CurControl.Tag.Equals(CurData) = False Then
                         'False防止重复赋值
                         Me.SetData(CurControl, CurData)
                     End If
-                    CurControl.Top = Me.LastTop
-                    Me.LastTop += Me.SubHeight
-                Else
-                    '其他部分位置赋值
-                    CurControl.Top -= Distance
                 End If
+                CurControl.Top = Idx * Me.SubHeight - CurTop Mod Me.SubHeight
                 Me.CurItor += 1
                 Me.CurItor = Me.CurItor Mod Me.ArrayControl.Length
             Next
-            ' These are kept for the next call's Distance and CurAmount.
+            ' Kept so the next call turns the ring by the rows scrolled.
             Me.LastTop = CurTop '记录偏移量
             Me.LastIndex = CurIndex
         Else

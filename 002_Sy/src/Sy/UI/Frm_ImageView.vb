@@ -29,6 +29,8 @@ Public Class Frm_ImageView
     End Sub
     Private Sub Frm_ImageView_Load(sender As Object, e As EventArgs)
         Myimg.Image = Me.image
+        ' Mono sizes an auto-size picture box only when its parent lays out.
+        Panel1.PerformLayout()
         ' Myimg auto-sizes to the picture, so the form takes the picture's natural size.
         Me.Width = Myimg.Width
         Me.Height = Myimg.Height

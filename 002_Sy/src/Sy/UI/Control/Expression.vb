@@ -188,10 +188,10 @@ Namespace Sy.UI.Control
 
         Private Sub Me_Move(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
             If Data Is Nothing Then Exit Sub
-            ' \ rounds both operands to whole numbers first, so 39.8 divides as 40: x = 100 gives
-            ' column 2. CurX then clamps the result into range.
-            CurX = (e.X - MarginLeft) \ (OneWidth + IntervalWidth)
-            CurY = (e.Y - MarginTop) \ (OneHeight + IntervalHeight)
+            ' Cells are fractional (39.8 wide in FaceBook mode), so the division keeps the fraction:
+            ' x = 438 lies in column 11. CurX then clamps the result into range.
+            CurX = Int((e.X - MarginLeft) / (OneWidth + IntervalWidth))
+            CurY = Int((e.Y - MarginTop) / (OneHeight + IntervalHeight))
         End Sub
 
         Private Sub Me_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.LostFocus
