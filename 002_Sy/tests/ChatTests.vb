@@ -58,12 +58,12 @@ Public Class ChatTests
         Left.翻译ToolStripMenuItem.PerformClick()
         Assert.Equal("hello:你好", Left.Content.Text)
         Dim Opening As New ComponentModel.CancelEventArgs()
-        Left.ContextMenuStrip1.GetType().GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Left.ContextMenuStrip1, {Opening})
+        Fire(Left.ContextMenuStrip1, "OnOpening", Opening)
         Assert.Equal({"False", "取消翻译"}, {Opening.Cancel.ToString(), Left.翻译ToolStripMenuItem.Text})
         Left.翻译ToolStripMenuItem.PerformClick()
         Assert.Equal("你好", Left.Content.Text)
         Left.Content.Visible = False
-        Left.ContextMenuStrip1.GetType().GetMethod("OnOpening", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Left.ContextMenuStrip1, {Opening})
+        Fire(Left.ContextMenuStrip1, "OnOpening", Opening)
         Assert.True(Opening.Cancel)
         Msgbox_left.Translate = Nothing
         f.Close()
@@ -128,6 +128,6 @@ Public Class ChatTests
     End Sub
 
     Private Shared Sub Move(Ctl As System.Windows.Forms.Control, X As Integer, Y As Integer)
-        Ctl.GetType().GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl, {New MouseEventArgs(MouseButtons.None, 0, X, Y, 0)})
+        Fire(Ctl, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, X, Y, 0))
     End Sub
 End Class

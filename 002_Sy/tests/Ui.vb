@@ -10,9 +10,11 @@ Public Module Ui
         Return f
     End Function
 
+    ''' <summary>Lets the X server and the window manager answer what the test asked of them.</summary>
     Public Sub Pump()
-        For i = 1 To 5
+        For i = 1 To 10
             Application.DoEvents()
+            Threading.Thread.Sleep(15)
         Next
     End Sub
 
@@ -38,11 +40,16 @@ Public Module Ui
     End Function
 
     Public Sub Click(Ctl As System.Windows.Forms.Control)
-        Ctl.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl, {EventArgs.Empty})
+        Fire(Ctl, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Raises an event of a control the way its input would, through its On... method.</summary>
+    Public Sub Fire(Ctl As Object, Method As String, Args As EventArgs)
+        Ctl.GetType().GetMethod(Method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl, {Args})
     End Sub
 End Module
 
-Public Module Screen
+Public Module ScreenShot
     ''' <summary>What the control shows on the X display, read back from the screen.</summary>
     Public Function Capture(Ctl As System.Windows.Forms.Control) As Bitmap
         Pump()
