@@ -41,8 +41,8 @@ Public Class PieChart
         Dim sb As New SolidBrush(Me.BackColor)
 
         SyncLock _Data
-            Dim total_val As Integer = 0
-            Dim total_of_segments As Integer = 0
+            Dim total_val As Double = 0
+            Dim total_of_segments As Double = 0
             ' The total must be known before any slice is drawn. Defaults 10, 30, 30 (total 70)
             ' give red 0° sweeping 51.4°, blue from 51.4° sweeping 154.3°, yellow from 205.7°
             ' sweeping 154.3°. An empty array draws nothing.
