@@ -31,6 +31,11 @@ Public Module Program
 
     Public Sub Main()
         Application.EnableVisualStyles()
+        Application.Run(MainWindow())
+    End Sub
+
+    ''' <summary>The example window: title bar, a paged product list, two chat bubbles, a dialog button and a status bar.</summary>
+    Public Function MainWindow() As Form
         Dim Db As New ProductsDb()
         Dim Main As New Form With {.Text = "Sy", .Width = 900, .Height = 620, .FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.CenterScreen}
         Dim Title As New Sy.UI.UserControl.TitleBar With {.Dock = DockStyle.Top, .Description = "Example"}
@@ -53,10 +58,16 @@ Public Module Program
 
         Dim Chat As New Sy.UI.MsgboxContent With {.Location = New Point(440, 50), .Size = New Size(450, 420)}
         Dim Left As New Sy.UI.Msgbox_left()
-        Left.Content.Text = "Hello! Right-click this text to copy or translate it."
+        Left.Content.Visible = False
+        Left.Pic.Image = New Bitmap(320, 200)
+        Using g = Graphics.FromImage(Left.Pic.Image)
+            g.Clear(Color.SteelBlue)
+            g.DrawString("Click the picture to view it", Main.Font, Brushes.White, 10, 10)
+        End Using
         Left.Sendtime.Text = Date.Now.ToString("HH:mm")
         Dim Right As New Sy.UI.Msgbox_right()
-        Right.Content.Text = "Hi, paging runs on the left."
+        Right.Content.Text = "Hello! Right-click this text to copy it."
+        Right.Pic.Visible = False
         Right.Sendtime.Text = Date.Now.ToString("HH:mm")
         Chat.Mypanel.Controls.Add(Left)
         Chat.Mypanel.Controls.Add(Right)
@@ -69,6 +80,6 @@ Public Module Program
 
         Main.Controls.AddRange({List, Pager, Chat, Ask, State, Title})
         AddHandler Main.Load, Sub() Pager.DoAdpterUI(1)
-        Application.Run(Main)
-    End Sub
+        Return Main
+    End Function
 End Module

@@ -1,7 +1,8 @@
 /*
  * Stand-in for the parts of Windows' user32.dll and uxtheme.dll that the library calls.
- * Windows DLLs cannot be had under Mono on Linux; this file is built into libuser32.so and
- * libuxtheme.so, which Mono loads for `Lib "user32"` / `Lib "uxtheme"` declarations.
+ * Windows DLLs cannot be had under Mono on Linux; this file is built into libuser32.so, and with
+ * -DUXTHEME into libuxtheme.so, which Mono loads for `Lib "user32"` / `Lib "uxtheme"` declarations.
+ * The two libraries export nothing in common, so each call reaches the one table of its library.
  * It keeps per-window state so that a read after a write gives back the written value, as
  * Windows does: window longs (FormStyleEx), class longs (FormClass), list-view group state and
  * footer (ListViewEx). DefWindowProc and ReleaseCapture move no window here; the last
@@ -9,6 +10,8 @@
  */
 #include <stdint.h>
 #include <string.h>
+
+#ifndef UXTHEME
 
 #define SLOTS 512
 #define FOOTER_MAX 260
@@ -150,9 +153,11 @@ intptr_t SendMessageW(intptr_t hwnd, int msg, int32_t wparam, intptr_t lparam)
 intptr_t SendMessage(intptr_t hwnd, int msg, int32_t wparam, intptr_t lparam) { return SendMessageW(hwnd, msg, wparam, lparam); }
 intptr_t SendMessageA(intptr_t hwnd, int msg, int32_t wparam, intptr_t lparam) { return SendMessageW(hwnd, msg, wparam, lparam); }
 
+#else
 /* uxtheme: the theme is drawing only, so nothing is kept. */
 int SetWindowTheme(intptr_t hwnd, const uint16_t *app_name, const uint16_t *id_list)
 {
     (void)hwnd; (void)app_name; (void)id_list;
     return 0;
 }
+#endif

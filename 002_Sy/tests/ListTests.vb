@@ -41,7 +41,7 @@ Public Class ListTests
         Dim f = Host(Lv)
         Lv.SetGroupState(ListViewEx.NativeMethods.LVGROUPState.Collapsible Or ListViewEx.NativeMethods.LVGROUPState.Collapsed)
         Lv.SetGroupFooter(G2, "footer")
-        Dim Id = Function(g As ListViewGroup) If(GetType(ListViewGroup).GetProperty("ID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(g), Lv.Groups.IndexOf(g))
+        Dim Id = Function(g As ListViewGroup) CInt(If(GetType(ListViewGroup).GetProperty("ID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(g), Lv.Groups.IndexOf(g)))
         For Each g In {G1, G2}
             Assert.Equal(9, SendMessageW(Lv.Handle, &H105C, Id(g), &HFF).ToInt32())
         Next
