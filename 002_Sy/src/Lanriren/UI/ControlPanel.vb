@@ -46,11 +46,7 @@ Public Class ControlPanel
         Me.SuspendLayout()
         '当前索引/上次滚动距离
         Dim CurIndex As Integer = CurTop \ Me.SubHeight
-        Dim Distance As Integer = CurTop - Me.LastTop
-        ' This is positive only when CurIndex fell below LastIndex, and it is capped at the pool
-        ' size. For example, LastIndex 5 and CurIndex 3 give 2 controls to refill.
-        Dim CurAmount As Integer = System.Math.Min(Me.LastIndex - CurIndex, Me.ArrayControl.Length)
-        Debug.Print($"DataCount:{DataCount} TotalHeight:{TotalHeight} VirtualHeight:{VirtualHeight} CurTop:{CurTop} CurIndex:{CurIndex} CurAmount:{CurAmount} Distance:{Distance}")
+        Debug.Print($"DataCount:{DataCount} TotalHeight:{TotalHeight} VirtualHeight:{VirtualHeight} CurTop:{CurTop} CurIndex:{CurIndex}")
         Dim DataVisibleCount As Integer = System.Math.Min(DataCount, Me.ArrayControl.Length) '数据可见数
         ' If the visible count is unchanged, controls are recycled. Otherwise the pool is reset
         ' from item 0, which happens only while the data count is still below the pool size.
@@ -76,7 +72,6 @@ Public Class ControlPanel
                 Me.CurItor = Me.CurItor Mod Me.ArrayControl.Length
             Next
             ' Kept so the next call turns the ring by the rows scrolled.
-            Me.LastTop = CurTop '记录偏移量
             Me.LastIndex = CurIndex
         Else
             '赋值数据设置显示隐藏
@@ -101,8 +96,6 @@ Public Class ControlPanel
                 End If
             Next
             Me.VisibleCount = DataVisibleCount
-            ' The reset lays out from top 0, so the next Distance is measured from 0.
-            Me.LastTop = 0
         End If
         Me.ResumeLayout()
     End Sub
