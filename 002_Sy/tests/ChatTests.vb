@@ -13,19 +13,23 @@ Public Class ChatTests
     Public Sub ClickingABubblePictureOpensTheViewerAtItsSize_ThenASecondPicture()
         Dim Left As New Msgbox_left(), Right As New Msgbox_right()
         Left.Pic.Image = Picture(300, 200, Color.Red)
-        Right.Pic.Image = Picture(120, 90, Color.Blue)
+        Right.Pic.Image = Picture(2000, 1500, Color.Blue)
         Dim f = Host(Left, Right)
-        Dim Seen As New List(Of Size)
+        Dim Seen As New List(Of Size), OnScreen As New List(Of Boolean), Desktop = Screen.PrimaryScreen.Bounds
         For Each Bubble As Object In {Left, Right}
             WhenShown(Of Frm_ImageView)(Sub(v)
                                             Assert.Same(Bubble.Pic.Image, Field(Of PictureBox)(v, "Myimg").Image)
                                             Assert.True(v.Modal)
                                             Seen.Add(v.Size)
-                                            Click(Field(Of System.Windows.Forms.Control)(v, "PictureBox1"))
+                                            Dim Close = Field(Of System.Windows.Forms.Control)(v, "PictureBox1")
+                                            OnScreen.Add(Desktop.Contains(v.Bounds) AndAlso Desktop.Contains(Close.PointToScreen(New Point(Close.Width \ 2, Close.Height \ 2))))
+                                            Click(Close)
                                         End Sub)
             Click(Bubble.Pic)
         Next
-        Assert.Equal({New Size(300, 200), New Size(120, 90)}, Seen)
+        ' A picture larger than the screen opens capped at the screen's size, on the screen.
+        Assert.Equal({New Size(300, 200), Desktop.Size}, Seen)
+        Assert.Equal({True, True}, OnScreen)
         Assert.False(Frm_ImageView.Instance.Visible)
         f.Close()
     End Sub
@@ -74,16 +78,20 @@ Public Class ChatTests
         Dim Chat As New MsgboxContent With {.Size = New Size(500, 300)}
         Dim f = Host(Chat)
         For i = 1 To 8
-            Dim B As New Msgbox_right()
+            Dim B As Object = If(i Mod 2 = 0, New Msgbox_right(), New Msgbox_left())
             B.Content.Text = "message " & i
             Chat.Mypanel.Controls.Add(B)
+            Pump()
+            ' The newest bubble's text is in view after every add.
+            Dim Y As Integer = Chat.Mypanel.PointToClient(B.Content.PointToScreen(Point.Empty)).Y
+            Dim H As Integer = B.Content.Height
+            Assert.InRange(Y, 0, Chat.Mypanel.ClientSize.Height - H)
         Next
-        Pump()
-        Assert.All(Chat.Mypanel.Controls.Cast(Of Msgbox_right), Sub(b) Assert.Equal(392, b.Content.Width))
+        Assert.All(Chat.Mypanel.Controls.Cast(Of Object), Sub(b) Assert.Equal(392, b.Content.Width))
         Assert.True(Chat.Mypanel.VerticalScroll.Value > 0)
         Chat.Width = 600
         Pump()
-        Assert.All(Chat.Mypanel.Controls.Cast(Of Msgbox_right), Sub(b) Assert.Equal(492, b.Content.Width))
+        Assert.All(Chat.Mypanel.Controls.Cast(Of Object), Sub(b) Assert.Equal(492, b.Content.Width))
         f.Close()
     End Sub
 

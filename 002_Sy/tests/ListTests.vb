@@ -89,6 +89,20 @@ Public Class ListTests
     End Sub
 
     <Fact>
+    Public Sub ColumnClick_SortsARowWithFewerCellsAsEmptyText()
+        Dim Lv = Filled(New ListView(), {"pen", "3", "Oslo"}, {"zed"}, {"box", "7", "Alta"})
+        Lv.Columns.Add("city", 100)
+        Dim f = Host(Lv)
+        AddHandler Lv.ColumnClick, AddressOf ListViewHelper.ListView_ColumnClick
+        Dim Names = Function() Lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+        Fire(Lv, "OnColumnClick", New ColumnClickEventArgs(2))
+        Assert.Equal({"zed", "box", "pen"}, Names())
+        Fire(Lv, "OnColumnClick", New ColumnClickEventArgs(2))
+        Assert.Equal({"pen", "box", "zed"}, Names())
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub ListViewAdapter_EnablesButtonsBySelectionChecksAndItems()
         Dim Lv = Filled(New ListView With {.CheckBoxes = True}, {"a", "1"}, {"b", "2"})
         Dim Edit As New Button(), Del As New Button(), All As New Button(), Check As New CheckBox()

@@ -33,6 +33,25 @@ Public Class PagerTests
     End Sub
 
     <Fact>
+    Public Sub Pager_EndsOnTheLastPageThatExistsWhenTheHostReportsFewerRows()
+        Dim P As New Pager With {.Size = New Size(80, 300), .PerpageCount = 200}
+        Dim f = Host(P)
+        Dim Rows = 450, Shown As String = ""
+        P.SetAapterUI(Sub(s, e)
+                          Shown = (e.offset + 1) & ".." & Math.Min(e.offset + e.Count, Rows)
+                          e.TotalCount = Rows
+                      End Sub)
+        P.DoAdpterUI()
+        P.DoAdpterUI(2)
+        Rows = 350
+        Field(Of Button)(P, "Btn_Next").PerformClick()
+        Dim B = Function(n As String) Field(Of Button)(P, n).Enabled
+        Assert.Equal({"201..350", "2", "2P"}, {Shown, Field(Of NumericUpDown)(P, "NUD_Page").Value.ToString(), Field(Of Label)(P, "Lab_PageCount").Text})
+        Assert.Equal({True, True, False, False}, {B("Btn_First"), B("Btn_Previous"), B("Btn_Next"), B("Btn_Last")})
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Pager_CountsPagesRoundingUp_LeavesThemBetweenBeginAndEndInit()
         Dim P As New Pager With {.PerpageCount = 200}
         P.TotalCount = 0
@@ -61,14 +80,21 @@ Public Class PagerTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub ControlPanel_ShowsConsecutiveItemsFromTheBarValue()
+    ''' <summary>A shown ControlPanel 480 high holding items 0 to 19 as labels 30 high.</summary>
+    Private Shared Function TwentyItems() As Lanriren.UI.ControlPanel
         Dim Panel As New Lanriren.UI.ControlPanel With {.Size = New Size(300, 480)}
-        Dim f = Host(Panel)
+        Host(Panel)
         Panel.Init(Function() New Label With {.Height = 30}, Sub(c, d) c.Text = CStr(d))
         For i = 0 To 19
             Panel.AddData(i)
         Next
+        Return Panel
+    End Function
+
+    <Fact>
+    Public Sub ControlPanel_ShowsConsecutiveItemsFromTheBarValue()
+        Dim Panel = TwentyItems()
+        Dim f = Panel.FindForm()
         Dim Bar = Field(Of VScrollBar)(Panel, "VScrollBar")
         For Each V In {90, 0, 120, 45, 30}
             Bar.Value = V
@@ -78,6 +104,25 @@ Public Class PagerTests
             Assert.Equal(Enumerable.Range(0, Shown.Count).Select(Function(k) k * 30 - V Mod 30), Shown.Select(Function(l) l.Top))
             Assert.True(Shown.Last().Bottom >= 480)
         Next
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ControlPanel_ArrowMovesOneItem_ThumbAtTheEndShowsTheLastItemWhole()
+        Dim Panel = TwentyItems()
+        Dim f = Panel.FindForm()
+        Dim Bar = Field(Of VScrollBar)(Panel, "VScrollBar")
+        Dim Drag = Sub(FromY As Integer, ToY As Integer)
+                       Fire(Bar, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, FromY, 0))
+                       Fire(Bar, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 5, ToY, 0))
+                       Fire(Bar, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, ToY, 0))
+                   End Sub
+        Drag(Bar.Height - 5, Bar.Height - 5)
+        Assert.Equal(30, Bar.Value)
+        ' Mono's own thumb rectangle: the thumb is dragged past the end of its track.
+        Drag(Field(Of Rectangle)(Bar, "ThumbPos").Top + 2, Bar.Height * 2)
+        Dim Last = Field(Of System.Windows.Forms.Control)(Panel, "Panel").Controls.Cast(Of Label).Single(Function(l) l.Text = "19")
+        Assert.Equal({120, 480}, {Bar.Value, Last.Bottom})
         f.Close()
     End Sub
 

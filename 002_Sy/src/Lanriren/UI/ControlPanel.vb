@@ -36,7 +36,9 @@ Public Class ControlPanel
         '设置滚动最大值
         Dim CurTop As Integer
         If VirtualHeight > 0 Then
-            Me.VScrollBar.Maximum = VirtualHeight
+            ' A page is the panel's height, so the thumb stops at Maximum - LargeChange + 1 = VirtualHeight.
+            Me.VScrollBar.LargeChange = Me.Height
+            Me.VScrollBar.Maximum = TotalHeight - 1
             CurTop = Me.VScrollBar.Value
             Me.VScrollBar.Enabled = True
         Else

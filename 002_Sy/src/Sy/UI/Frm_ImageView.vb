@@ -31,11 +31,12 @@ Public Class Frm_ImageView
         Myimg.Image = Me.image
         ' Mono sizes an auto-size picture box only when its parent lays out.
         Panel1.PerformLayout()
-        ' Myimg auto-sizes to the picture, so the form takes the picture's natural size.
-        Me.Width = Myimg.Width
-        Me.Height = Myimg.Height
         ' Caps the form at the primary screen's size.
         Me.MaximumSize = New Size(My.Computer.Screen.Bounds.Width, My.Computer.Screen.Bounds.Height)
+        ' Myimg auto-sizes to the picture, so the form takes the picture's natural size within the
+        ' cap. Mono does not apply MaximumSize itself, so the form would centre at the uncapped size.
+        Me.Width = Math.Min(Myimg.Width, Me.MaximumSize.Width)
+        Me.Height = Math.Min(Myimg.Height, Me.MaximumSize.Height)
         ShowDialog(Me.OwnerFrom)
     End Sub
 End Class

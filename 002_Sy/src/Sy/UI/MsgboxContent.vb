@@ -12,10 +12,10 @@ Public Class MsgboxContent
     End Sub
 
     ''' <summary>
-    ''' Scrolls to the bottom so the newest item stays in view.
+    ''' Scrolls to the last page so the newest item stays in view.
     ''' </summary>
     Private Sub Mypanel_ControlAdded(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
-        Mypanel.VerticalScroll.Value = Mypanel.VerticalScroll.Maximum
+        Mypanel.VerticalScroll.Value = Mypanel.VerticalScroll.Maximum - Mypanel.VerticalScroll.LargeChange + 1
     End Sub
 
     ''' <summary>

@@ -87,6 +87,11 @@ Public Class Pager
             ' Runs before the page box and buttons update, so a total the host reports here feeds
             ' the PageCount checks below.
             DoAdpterUI(startIndex, _PerpageCount)
+            ' A host that reports fewer rows leaves the page past the end: load the last page instead.
+            If value > PageCount Then
+                CurrentPage = PageCount
+                Return
+            End If
             NUD_Page.Value = value
             _CurrentPage = value
             If value = 1 AndAlso (PageCount = 1 OrElse PageCount = -1) Then '禁用两个
