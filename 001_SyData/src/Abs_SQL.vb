@@ -64,7 +64,7 @@ Public MustInherit Class Abs_SQL
         SyncLock Me '本方法锁定此类只能同时执行一个方法
             Dim cmd As DbCommand = conn.CreateCommand
             cmd.CommandText = StrSQL
-            cmd.Transaction = If(CreateDbTransaction, LastDbTransaction)
+            cmd.Transaction = ActiveTransaction
             cmd.Prepare()
             Return Execute(cmd, StrSQL)
         End SyncLock
@@ -72,6 +72,17 @@ Public MustInherit Class Abs_SQL
 
     '创建事物
     Public MustOverride Function BeginTransaction() As DbTransaction
+
+    ''' <summary>
+    ''' The transaction that commands join: CreateDbTransaction, else the last one begun, while it
+    ''' is open. One committed or rolled back through its own object has no connection left.
+    ''' </summary>
+    Private ReadOnly Property ActiveTransaction As DbTransaction
+        Get
+            Dim Tr = If(CreateDbTransaction, LastDbTransaction)
+            Return If(Tr?.Connection Is Nothing, Nothing, Tr)
+        End Get
+    End Property
 
     ''' <summary>
     ''' 执行SQL
@@ -148,6 +159,7 @@ Public MustInherit Class Abs_SQL
         SyncLock Me
             Dim cmd As DbCommand = conn.CreateCommand
             cmd.CommandText = StrSQL
+            cmd.Transaction = ActiveTransaction
             cmd.Prepare()
             p.DbType = DbType.String
             p.Value = Content
@@ -186,6 +198,7 @@ Public MustInherit Class Abs_SQL
         Dim cmd As DbCommand
         cmd = conn.CreateCommand
         cmd.CommandText = StrSQL
+        cmd.Transaction = ActiveTransaction
 
         Try
             Return cmd.ExecuteReader
@@ -295,8 +308,9 @@ Public MustInherit Class Abs_SQL
         If rd.Read() Then
             Dim tmpList As New List(Of String)
             Do
-
-                tmpList.Add(CStr(rd(Field.Replace("[", "").Replace("]", ""))))
+                ' A NULL reads as Nothing, as in GetDataReaderValue.
+                Dim Value = rd(Field.Replace("[", "").Replace("]", ""))
+                tmpList.Add(If(IsDBNull(Value), Nothing, CStr(Value)))
             Loop While rd.Read()
             Result = tmpList.ToArray()
         Else
@@ -313,8 +327,11 @@ Public MustInherit Class Abs_SQL
     ''' <param name="AdapteRecord"></param>
     Public Sub Adapter(SelectSQL As String, AdapteRecord As AdapteRecord)
         Dim rd = DoSelect(SelectSQL)
-        Adapter(rd, AdapteRecord)
-        rd.Close()
+        Try
+            Adapter(rd, AdapteRecord)
+        Finally
+            rd.Close()
+        End Try
     End Sub
 
     ''' <summary>

@@ -56,6 +56,8 @@ Public Class AbsSQLTests
         Db.Execute("insert into t (name) values ('gone')")
         Tr.Rollback()
         Assert.Empty(Db.Names())
+        Db.Execute("insert into t (name) values ('after')")
+        Assert.Equal({"after"}, Db.Names())
     End Sub
 
     <Fact>
@@ -83,6 +85,7 @@ Public Class AbsSQLTests
         Fill()
         Assert.Equal({"a", "c"}, Db.SelectColumn("t", "[name]", "note is not null"))
         Assert.Empty(Db.SelectColumn("t", "name", "id = 99"))
+        Assert.Equal({"x", Nothing, "z"}, Db.SelectColumn("t", "note"))
     End Sub
 
     <Fact>
