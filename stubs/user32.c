@@ -4,9 +4,9 @@
  * -DUXTHEME into libuxtheme.so, which Mono loads for `Lib "user32"` / `Lib "uxtheme"` declarations.
  * The two libraries export nothing in common, so each call reaches the one table of its library.
  * It keeps per-window state so that a read after a write gives back the written value, as
- * Windows does: window longs (FormStyleEx), class longs (FormClass), list-view group state and
- * footer (ListViewEx). DefWindowProc and ReleaseCapture move no window here; the last
- * DefWindowProc call is kept so a test can see which command was sent.
+ * Windows does: window longs (FormStyleEx), class longs (FormClass), list-view group state (the
+ * flags named in stateMask) and footer (ListViewEx). DefWindowProc and ReleaseCapture move no
+ * window here; the last DefWindowProc call is kept so a test can see which command was sent.
  */
 #include <stdint.h>
 #include <string.h>
@@ -127,7 +127,7 @@ intptr_t SendMessageW(intptr_t hwnd, int msg, int32_t wparam, intptr_t lparam)
     case LVM_SETGROUPINFO:
         s = group_slot(hwnd, (int)wparam);
         if (g->mask & LVGF_STATE)
-            groups[s].state = g->state;
+            groups[s].state = (groups[s].state & ~g->stateMask) | (g->state & g->stateMask);
         if (g->mask & LVGF_FOOTER) {
             memset(groups[s].footer, 0, sizeof groups[s].footer);
             for (n = 0; g->pszFooter && g->pszFooter[n] && n < FOOTER_MAX - 1; n++)

@@ -9,6 +9,12 @@ Public Class ChartTests
         Dim Red = CountNear(Shot, Color.Red), Blue = CountNear(Shot, Color.Blue)
         Assert.InRange(Blue / Red, 2.8, 3.2)
         Assert.Equal(Color.Red.ToArgb(), Shot.GetPixel(150, 130).ToArgb())
+        Pie.Data = {New PieChart.Block(0.4, Color.Red), New PieChart.Block(0.4, Color.Blue)}
+        Pie.Refresh()
+        Shot = Capture(Pie)
+        Assert.InRange(CountNear(Shot, Color.Blue) / CountNear(Shot, Color.Red), 0.9, 1.1)
+        Pie.Data = Nothing
+        Pie.DrawPieChart(Graphics.FromImage(Shot), 0, 0, 200, 200)
         f.Close()
     End Sub
 

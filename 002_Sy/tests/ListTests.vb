@@ -39,11 +39,14 @@ Public Class ListTests
         Dim G1 As New ListViewGroup("one"), G2 As New ListViewGroup("two")
         Lv.Groups.AddRange({G1, G2})
         Dim f = Host(Lv)
-        Lv.SetGroupState(ListViewEx.NativeMethods.LVGROUPState.Collapsible Or ListViewEx.NativeMethods.LVGROUPState.Collapsed)
         Lv.SetGroupFooter(G2, "footer")
         Dim Id = Function(g As ListViewGroup) CInt(If(GetType(ListViewGroup).GetProperty("ID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(g), Lv.Groups.IndexOf(g)))
-        For Each g In {G1, G2}
-            Assert.Equal(9, SendMessageW(Lv.Handle, &H105C, Id(g), &HFF).ToInt32())
+        ' Collapsible and collapsed, then back to normal.
+        For Each State In {9, 0}
+            Lv.SetGroupState(State)
+            For Each g In {G1, G2}
+                Assert.Equal(State, SendMessageW(Lv.Handle, &H105C, Id(g), &HFF).ToInt32())
+            Next
         Next
         Dim Info As New ListViewEx.NativeMethods.LVGROUP With {.mask = ListViewEx.NativeMethods.LVGROUPMask.Footer, .cchFooter = 32}
         Info.pszFooter = Runtime.InteropServices.Marshal.AllocHGlobal(64)

@@ -48,6 +48,10 @@ Public Class PagerTests
         Dim B = Function(n As String) Field(Of Button)(P, n).Enabled
         Assert.Equal({"201..350", "2", "2P"}, {Shown, Field(Of NumericUpDown)(P, "NUD_Page").Value.ToString(), Field(Of Label)(P, "Lab_PageCount").Text})
         Assert.Equal({True, True, False, False}, {B("Btn_First"), B("Btn_Previous"), B("Btn_Next"), B("Btn_Last")})
+        Rows = 0
+        P.DoAdpterUI()
+        Assert.Equal({"1", "1P"}, {Field(Of NumericUpDown)(P, "NUD_Page").Value.ToString(), Field(Of Label)(P, "Lab_PageCount").Text})
+        Assert.Equal({False, False, False, False}, {B("Btn_First"), B("Btn_Previous"), B("Btn_Next"), B("Btn_Last")})
         f.Close()
     End Sub
 

@@ -39,7 +39,7 @@ Public Class TitleBarTests
             If TypeOf Bar IsNot Sy.UI.UserControl.SmallTitleBar Then
                 Dim Min = Field(Of System.Windows.Forms.Control)(Bar, "Pic_Min")
                 Assert.False(Field(Of System.Windows.Forms.Control)(Bar, "Pic_Max").Visible)
-                Assert.Equal(Close.Left - 8, Min.Right)
+                Assert.Equal(Close.Left - 4, Min.Right)
             End If
             f.Width = 700
             Pump()
@@ -114,6 +114,12 @@ Public Class TitleBarTests
             Seen.Add(CType(Pic, PictureBox).Image)
         Next
         Assert.Equal({Pic.Image_MouseEnter, Pic.Image_MouseDown, Pic.Image_Leave}, Seen)
+        ' Without a leave picture, leaving shows the picture set before the hover again.
+        Dim Plain As New Lanriren.UI.Control.PictureBox With {.Image = New Bitmap(4, 4), .Image_MouseEnter = New Bitmap(4, 4)}
+        Dim Original = Plain.Image
+        Fire(Plain, "OnMouseEnter", EventArgs.Empty)
+        Fire(Plain, "OnMouseLeave", EventArgs.Empty)
+        Assert.Same(Original, CType(Plain, PictureBox).Image)
         f.Close()
     End Sub
 

@@ -25,10 +25,17 @@ Public Class PieChart
     End Class
 
     Private _Data As Block() = New Block() {New Block(10.0, Color.Red), New Block(30.0, Color.CadetBlue), New Block(30.0, Color.Yellow)}
+    ''' <summary>
+    ''' Guards _Data: one object for the setter and the paint, whichever array _Data holds.
+    ''' </summary>
+    Private ReadOnly DataLock As New Object
+    ''' <summary>
+    ''' Nothing is kept as an empty array, which draws nothing.
+    ''' </summary>
     Property Data As Block()
         Set(value As Block())
-            SyncLock _Data
-                _Data = value
+            SyncLock DataLock
+                _Data = If(value, New Block() {})
             End SyncLock
         End Set
         Get
@@ -40,7 +47,7 @@ Public Class PieChart
         surface.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Dim sb As New SolidBrush(Me.BackColor)
 
-        SyncLock _Data
+        SyncLock DataLock
             Dim total_val As Double = 0
             Dim total_of_segments As Double = 0
             ' The total must be known before any slice is drawn. Defaults 10, 30, 30 (total 70)

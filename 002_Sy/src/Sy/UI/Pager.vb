@@ -185,10 +185,10 @@ Public Class Pager
     Private Sub DoAdpterUI(StartingPoint As Integer, Count As Integer)
         Dim arg As New AdapterUIEventArgs(StartingPoint, Count)
         RaiseEvent AdapterUI(Me, arg)
-        ' Only a positive TotalCount set by a handler updates the page count, so reporting zero
+        ' A TotalCount set by a handler, zero included, updates the page count; -1 (none reported)
         ' keeps the old total.
         If Not _AdapterUIEvent Is Nothing Then _AdapterUIEvent(Me, arg)
-        If arg.TotalCount > 0 Then TotalCount = arg.TotalCount
+        If arg.TotalCount >= 0 Then TotalCount = arg.TotalCount
     End Sub
 
     Public Sub DoAdpterUI(PageNum As Integer)

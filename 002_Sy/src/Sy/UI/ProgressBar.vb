@@ -31,7 +31,7 @@ Public Class ProgressBar
         Dim rec As Rectangle = e.ClipRectangle
         Dim g As Graphics = e.Graphics
         ' Clipping to the whole control means every paint redraws the entire bar.
-        g.Clip = New Region(New Rectangle(0, 0, Width, Height))
+        g.SetClip(New Rectangle(0, 0, Width, Height))
         Dim outline As New Rectangle(0, 0, Width - 1, Height - 1)
         g.FillRectangle(Brushes.White, outline)
         g.DrawRectangle(Pens.Black, outline)

@@ -168,8 +168,9 @@ Public Class PictureBox
                 If Me.LinkPanelVisible Then Exit Sub
                 If Me.Image_Leave Is Nothing Then
                     If Me._Image Is Nothing Then Exit Sub
-                    MyBase.Image = Me.Image
-                    Me._UpImage = Me.Image
+                    ' Me.Image reads the hover picture now; _Image is the one set before it.
+                    MyBase.Image = Me._Image
+                    Me._UpImage = Me._Image
                 Else
                     MyBase.Image = Me.Image_Leave
                     ' Me.Image now reads back Image_Leave, so a later release shows the leave

@@ -175,10 +175,10 @@ Public Class IconTitleBar
                 Pic_Max.Visible = True
                 x = x - Pic_Max.Width
                 Pic_Max.Left = x
+                x = x - spacing
             End If
             Pic_Min.Visible = frm.MinimizeBox
             If frm.MinimizeBox Then
-                x = x - spacing
                 x = x - Pic_Min.Width
                 Pic_Min.Left = x
             End If

@@ -329,7 +329,11 @@ Namespace Sy.UI.Control
             End If
             ' In FaceBook mode, cell (2, 1) is outlined at x = 79.6, y = 40, size 39.8 x 40.
             g.DrawRectangle(borderPen, MarginLeft + _CurX * (OneWidth + IntervalWidth), MarginTop + _CurY * (OneHeight + IntervalHeight), OneWidth, OneHeight)
+            g.Dispose()
+            ' The bitmap that the last Draw made is shown no more; __Image stays for the next one.
+            Dim Shown = MyBase.Image
             MyBase.Image = img
+            If Shown IsNot __Image Then Shown?.Dispose()
         End Sub
 
         Private _GridLine As Boolean
@@ -378,6 +382,7 @@ Namespace Sy.UI.Control
                         Dim Y As Single = MarginTop + i * (OneHeight + IntervalHeight)
                         g.DrawLine(Gridpen, MarginLeft, Y, XX, Y)
                     Next
+                    g.Dispose()
 
                     __Image = img
                 Else

@@ -105,13 +105,17 @@ Namespace Sy.UI.Control
 						sngProgress /= 100
 					End If
 					g.FillRectangle(Brushes.White, rect)
-					g.DrawRectangle(New Pen(e.SubItem.ForeColor), rect)
+					Using OutlinePen As New Pen(e.SubItem.ForeColor)
+						g.DrawRectangle(OutlinePen, rect)
+					End Using
 
 					' The fill sits inside the outline. A 95 px outline at 0.5 gives CInt(47.5) =
 					' 48, minus 1 = 47 px. Nothing clamps the fraction, so 150 gives a fill 1.5
 					' times the outline width.
 					Dim progessRect = New Rectangle(rect.Left + 1, rect.Top + 1, CInt((((rect.Width) * sngProgress))) - 1, rect.Height - 1)
-					g.FillRectangle(New SolidBrush(Me.ProgressBackColor), progessRect)
+					Using ProgressBrush As New SolidBrush(Me.ProgressBackColor)
+						g.FillRectangle(ProgressBrush, progessRect)
+					End Using
 					Dim stringRect As Rectangle
 					' The text box spans the whole outline, not just the filled part, so the label
 					' is centred on the cell. It is centred vertically only when the font is
@@ -127,7 +131,9 @@ Namespace Sy.UI.Control
 						textFormat.Trimming = StringTrimming.EllipsisCharacter
 						' "p1" multiplies by 100 and shows one decimal, so 0.5 appears as 50.0
 						' with the culture's percent sign.
-						e.Graphics.DrawString(sngProgress.ToString("p1"), e.SubItem.Font, New SolidBrush(Me.ProgressTextColor), stringRect, textFormat)
+						Using TextBrush As New SolidBrush(Me.ProgressTextColor)
+							e.Graphics.DrawString(sngProgress.ToString("p1"), e.SubItem.Font, TextBrush, stringRect, textFormat)
+						End Using
 					End Using
 				End If
 
@@ -192,6 +198,9 @@ Namespace Sy.UI.Control
 				Dim lvgrp = New NativeMethods.LVGROUP()
 				lvgrp.cbSize = CInt(Runtime.InteropServices.Marshal.SizeOf(lvgrp))
 				lvgrp.state = CInt(state)
+				' Every state flag is in stateMask, so the group takes exactly the given state
+				' and Normal clears them all.
+				lvgrp.stateMask = &HFFUI
 				' Only the State bit is set in the mask, so the control reads only the state
 				' fields from this structure.
 				lvgrp.mask = NativeMethods.LVGROUPMask.State

@@ -63,8 +63,9 @@ Public Class Frm_InputBox
     ''' Each call builds a fresh form, since New is private.
     ''' </summary>
     Public Shared Function Show(ByVal DefaultValue As String, ByVal btnName As String(), Optional ByVal Title As String = "请输入...", Optional Parent As IWin32Window = Nothing, Optional ByVal doEvent As Action() = Nothing) As String
-        Dim f As New Frm_InputBox
-        Return f._Show(DefaultValue, btnName, Title, Parent, doEvent)
+        Using f As New Frm_InputBox
+            Return f._Show(DefaultValue, btnName, Title, Parent, doEvent)
+        End Using
     End Function
 
 End Class

@@ -58,8 +58,9 @@ Partial Public Class Frm_InputBoxWithMsg
     ''' <param name="btnName">按钮名称集合 最多2个 第一个为此消息框的DialogResult值</param>
     ''' <param name="doEvent">点击按钮要执行的事件</param>
     Public Shared Function Show(ByVal info As String, ByVal DefaultValue As String, ByVal btnName As String(), Optional ByVal Title As String = "请输入...", Optional ByVal Parent As IWin32Window = Nothing, Optional ByVal doEvent As Action() = Nothing) As String
-        Dim msg As New Frm_InputBoxWithMsg
-        Return msg._Show(info, DefaultValue, btnName, Title, Parent, doEvent)
+        Using msg As New Frm_InputBoxWithMsg
+            Return msg._Show(info, DefaultValue, btnName, Title, Parent, doEvent)
+        End Using
     End Function
 
 End Class

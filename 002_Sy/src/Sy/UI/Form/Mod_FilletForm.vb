@@ -9,8 +9,9 @@ Public Module Mod_FilletForm
 	''' <param name="r">圆角参数 </param>
     Public Sub RegisterFilletForm(ByVal frm As System.Windows.Forms.Form, Optional ByVal r As Integer = 25)
         ' Uses the client size at call time, so call again after the window is resized.
-        Dim g = GetRoundedRectPath(frm.ClientRectangle, r)
-        frm.Region = New Region(g)
+        Using g = GetRoundedRectPath(frm.ClientRectangle, r)
+            frm.Region = New Region(g)
+        End Using
     End Sub
     ''' <summary>
     ''' 获取圆角Path

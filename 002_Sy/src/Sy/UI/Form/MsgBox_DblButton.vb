@@ -67,8 +67,9 @@ Public Class MsgBox_DblButton
     ''' <param name="Title">信息框主题，可不填写</param>
     ''' <param name="Parent">父窗体</param>
     Public Overloads Shared Function Show(info As String, btnName() As String, Optional Title As String = "提示", Optional ByVal Parent As IWin32Window = Nothing, Optional doEvent() As System.Action = Nothing) As DialogResult
-        Dim f = New MsgBox_DblButton
-        Return f._Show(info, btnName, Title, Parent, doEvent)
+        Using f = New MsgBox_DblButton
+            Return f._Show(info, btnName, Title, Parent, doEvent)
+        End Using
     End Function
 
 End Class

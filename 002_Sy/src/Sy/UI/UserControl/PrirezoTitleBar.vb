@@ -118,10 +118,10 @@ Public Class PrirezoTitleBar
             Pic_Max.Visible = True
             width = width - Pic_Max.Width
             Pic_Max.Left = width
+            width = width - space
         End If
         Pic_Min.Visible = frm.MinimizeBox
         If frm.MinimizeBox = True Then
-            width = width - space
             width = width - Pic_Min.Width
             Pic_Min.Left = width
         End If

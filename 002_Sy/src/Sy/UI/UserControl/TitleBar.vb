@@ -103,13 +103,12 @@ Partial Public Class TitleBar
             Pic_Max.Visible = True
             Start_Left -= Pic_Max.Width
             Pic_Max.Left = Start_Left
+            ' The gap left of maximize; with maximize hidden, minimize sits at 215.
+            Start_Left -= Margin
         End If
         ''最小化按钮
         Pic_Min.Visible = frm.MinimizeBox
         If frm.MinimizeBox = True Then
-            ' This gap is added only when minimize is shown. With maximize hidden, minimize sits
-            ' at 211.
-            Start_Left -= Margin
             Start_Left -= Pic_Min.Width
             Pic_Min.Left = Start_Left
         End If
