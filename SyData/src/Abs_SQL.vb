@@ -113,18 +113,18 @@ Public MustInherit Class Abs_SQL
     ''' <param name="SQL"></param>
     ''' <returns></returns>
     Private Function IsQuery(ByVal SQL As String) As Boolean
-        Dim QutoChar? As Char = Nothing
+        Dim QuoteChar? As Char = Nothing
         Dim Flag As Boolean = True
         Dim Str As New Text.StringBuilder
         For Each Ch As Char In SQL
-            If Not QutoChar.HasValue Then
+            If Not QuoteChar.HasValue Then
 
                 If "'".Equals(Ch) OrElse """".Equals(Ch) OrElse "`".Equals(Ch) Then
-                    QutoChar = Ch
+                    QuoteChar = Ch
                     Flag = False
                 End If
             Else
-                If QutoChar.Equals(Ch) Then Flag = Not Flag
+                If QuoteChar.Equals(Ch) Then Flag = Not Flag
             End If
 
             If Flag Then Str.Append(Ch)

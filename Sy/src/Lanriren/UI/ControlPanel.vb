@@ -109,11 +109,11 @@ Public Class ControlPanel
     ''' empty array.
     ''' </summary>
     Public Function GetSubControls(Optional Count As Integer = 1) As System.Windows.Forms.Control()
-        Dim l_ As New List(Of System.Windows.Forms.Control)
+        Dim ControlList As New List(Of System.Windows.Forms.Control)
         For I As Integer = 1 To Count
-            l_.Add(Me.GetSubControl.Invoke)
+            ControlList.Add(Me.GetSubControl.Invoke)
         Next
-        Return l_.ToArray
+        Return ControlList.ToArray
     End Function
     '初始化
     Public Sub Init(GetSubControl As Func(Of System.Windows.Forms.Control), Optional DealDataAdapte As AdapteHandle = Nothing)
@@ -135,20 +135,20 @@ Public Class ControlPanel
         Else
             Me.AdapteHandle = DealDataAdapte
         End If
-        Dim l_ As New List(Of System.Windows.Forms.Control)
+        Dim ControlList As New List(Of System.Windows.Forms.Control)
         '先添加一个高度
-        Dim SigleControl As System.Windows.Forms.Control = Me.GetSubControls()(0)
+        Dim FirstControl As System.Windows.Forms.Control = Me.GetSubControls()(0)
         ' A height of 0 makes the division below throw.
-        Me.SubHeight = SigleControl.Height
+        Me.SubHeight = FirstControl.Height
         Me.VScrollBar.SmallChange = Me.SubHeight
-        Me.Panel.Controls.Add(SigleControl)
-        l_.Add(SigleControl)
+        Me.Panel.Controls.Add(FirstControl)
+        ControlList.Add(FirstControl)
         '添加面板自身高度组件
         Dim CurHeight As Integer = Me.Height \ Me.SubHeight + 1
         Dim RangeControl As System.Windows.Forms.Control() = Me.GetSubControls(CurHeight - 1)
         Me.Panel.Controls.AddRange(RangeControl)
-        l_.AddRange(RangeControl)
-        Me.ArrayControl = l_.ToArray
+        ControlList.AddRange(RangeControl)
+        Me.ArrayControl = ControlList.ToArray
     End Sub
     Public Sub Init(SubControlType As Type, Optional DealDataAdapte As AdapteHandle = Nothing)
         Me.Init(Function()

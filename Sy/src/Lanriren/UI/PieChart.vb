@@ -58,8 +58,8 @@ Public Class PieChart
             Next
 
             For Each data_i In _Data
-                Using sb_BS As New SolidBrush(data_i.Color)
-                    surface.FillPie(sb_BS, x, y, w, h, CSng(total_of_segments * 360 / total_val), CSng(data_i.Value * 360 / total_val))
+                Using SliceBrush As New SolidBrush(data_i.Color)
+                    surface.FillPie(SliceBrush, x, y, w, h, CSng(total_of_segments * 360 / total_val), CSng(data_i.Value * 360 / total_val))
                 End Using
                 total_of_segments += data_i.Value
             Next

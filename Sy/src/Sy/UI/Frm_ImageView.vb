@@ -1,7 +1,7 @@
 Namespace Sy.UI
 Public Class Frm_ImageView
     Private image As Image
-    Private OwnerFrom As IWin32Window
+    Private OwnerForm As IWin32Window
 #Region "单例模式"
     Private Shared _Instance As Frm_ImageView = New Frm_ImageView
     Public Shared ReadOnly Property Instance As Frm_ImageView
@@ -24,10 +24,10 @@ Public Class Frm_ImageView
     ''' </summary>
     Public Overloads Sub Show(ByVal Owner As IWin32Window, ByVal image As Image)
         Me.image = image
-        Me.OwnerFrom = Owner
-        Frm_ImageView_Load(Me, EventArgs.Empty)
+        Me.OwnerForm = Owner
+        ShowAtImageSize(Me, EventArgs.Empty)
     End Sub
-    Private Sub Frm_ImageView_Load(sender As Object, e As EventArgs)
+    Private Sub ShowAtImageSize(sender As Object, e As EventArgs)
         Myimg.Image = Me.image
         ' Mono sizes an auto-size picture box only when its parent lays out.
         Panel1.PerformLayout()
@@ -37,7 +37,7 @@ Public Class Frm_ImageView
         ' cap. Mono does not apply MaximumSize itself, so the form would centre at the uncapped size.
         Me.Width = Math.Min(Myimg.Width, Me.MaximumSize.Width)
         Me.Height = Math.Min(Myimg.Height, Me.MaximumSize.Height)
-        ShowDialog(Me.OwnerFrom)
+        ShowDialog(Me.OwnerForm)
     End Sub
 End Class
 End Namespace

@@ -22,7 +22,7 @@ Public Class MsgboxContent
     ''' Every child must implement INF_Width, or the loop cast fails; each gets the control width
     ''' less 108 pixels.
     ''' </summary>
-    Private Sub Mypanel_Paint_1(sender As Object, e As EventArgs) Handles Mypanel.SizeChanged, Mypanel.Paint
+    Private Sub Mypanel_SetChildWidths(sender As Object, e As EventArgs) Handles Mypanel.SizeChanged, Mypanel.Paint
         Mypanel.PerformLayout()
         For Each item As INF_Width In Mypanel.Controls
             item.SetWidth(Me.Width - 108)
@@ -30,7 +30,7 @@ Public Class MsgboxContent
         Mypanel.ResumeLayout()
     End Sub
 
-    Private Sub Mypanel_Paint_adfgh1(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
+    Private Sub Mypanel_ControlAdded_SetWidth(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
         Dim sd As INF_Width = e.Control
         sd.SetWidth(Me.Width - 108)
 

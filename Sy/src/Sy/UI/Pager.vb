@@ -152,11 +152,11 @@ Public Class Pager
             Btn_Previous.SetBounds(CurrX, 1, BtnWidth, BtnHeight)
             CurrX += (BtnWidth + Interval)
             ' Splits the height left after two 23-pixel rows into three equal gaps.
-            Dim Hfn = (Me.Height - 46) \ 3
-            Dim CurrY = Hfn
+            Dim RowGap = (Me.Height - 46) \ 3
+            Dim CurrY = RowGap
             If HasLabel Then
                 Lab_PageCount.SetBounds(CurrX, CurrY, BtnWidth, 23)
-                CurrY += (Hfn + 23)
+                CurrY += (RowGap + 23)
                 NUD_Page.SetBounds(CurrX, CurrY, BtnWidth, 23)
             Else
                 Lab_PageCount.SetBounds(CurrX, 1, BtnWidth, BtnHeight)

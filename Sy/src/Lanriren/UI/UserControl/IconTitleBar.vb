@@ -34,7 +34,7 @@ Public Class IconTitleBar
         End Get
         Set(value As String)
             _Description = value
-            UndateTitle()
+            UpdateTitle()
         End Set
     End Property
 
@@ -87,7 +87,7 @@ Public Class IconTitleBar
     ''' <summary>
     ''' An empty Description shows the name alone; otherwise "name|desc", e.g. "Editor|Untitled".
     ''' </summary>
-    Private Sub UndateTitle()
+    Private Sub UpdateTitle()
         If _Description.Length = 0 Then
             Lab_Title.Text = _SoftName
         Else
@@ -142,11 +142,11 @@ Public Class IconTitleBar
             AddHandler Me.Parent.TextChanged, Sub(Frm As Object, Parent_e As EventArgs)
                                                   Dim ctl As System.Windows.Forms.Control = CType(Frm, System.Windows.Forms.Control)
                                                   _SoftName = ctl.Text
-                                                  UndateTitle()
+                                                  UpdateTitle()
                                               End Sub
             ' TextChanged only reports later edits, so the current text is read now.
             _SoftName = Me.Parent.Text
-            UndateTitle()
+            UpdateTitle()
         End If
     End Sub
 

@@ -48,16 +48,16 @@ Namespace Sy.UI.Common
                 Next
                 Return IsExecute
             Else
-                Dim Action As Boolean = False
+                Dim IsExecute As Boolean = False
                 ' The count must match exactly: with Count 2 and three items, act never runs and
                 ' False is returned.
                 If Ltv.Count = Count Then
-                    Action = True
+                    IsExecute = True
                     For Each item As ListViewItem In Ltv
                         act(item)
                     Next
                 End If
-                Return Action
+                Return IsExecute
             End If
         End Function
         ''' <summary>

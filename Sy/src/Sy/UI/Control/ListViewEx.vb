@@ -112,18 +112,18 @@ Namespace Sy.UI.Control
 					' The fill sits inside the outline. A 95 px outline at 0.5 gives CInt(47.5) =
 					' 48, minus 1 = 47 px. Nothing clamps the fraction, so 150 gives a fill 1.5
 					' times the outline width.
-					Dim progessRect = New Rectangle(rect.Left + 1, rect.Top + 1, CInt((((rect.Width) * sngProgress))) - 1, rect.Height - 1)
+					Dim progressRect = New Rectangle(rect.Left + 1, rect.Top + 1, CInt((((rect.Width) * sngProgress))) - 1, rect.Height - 1)
 					Using ProgressBrush As New SolidBrush(Me.ProgressBackColor)
-						g.FillRectangle(ProgressBrush, progessRect)
+						g.FillRectangle(ProgressBrush, progressRect)
 					End Using
 					Dim stringRect As Rectangle
 					' The text box spans the whole outline, not just the filled part, so the label
 					' is centred on the cell. It is centred vertically only when the font is
 					' shorter than the bar.
-					If e.SubItem.Font.Height < progessRect.Height Then
-						stringRect = New Rectangle(progessRect.Left + 1, progessRect.Top + (progessRect.Height - e.SubItem.Font.Height) \ 2, rect.Width - 2, e.SubItem.Font.Height)
+					If e.SubItem.Font.Height < progressRect.Height Then
+						stringRect = New Rectangle(progressRect.Left + 1, progressRect.Top + (progressRect.Height - e.SubItem.Font.Height) \ 2, rect.Width - 2, e.SubItem.Font.Height)
 					Else
-						stringRect = New Rectangle(progessRect.Left + 1, progessRect.Top + 1, rect.Width - 2, progessRect.Height - 1)
+						stringRect = New Rectangle(progressRect.Left + 1, progressRect.Top + 1, rect.Width - 2, progressRect.Height - 1)
 					End If
 					Using textFormat = New StringFormat()
 						textFormat.Alignment = StringAlignment.Center

@@ -45,16 +45,16 @@ Public Class MsgBox_DblButton
     End Sub
 
     Private Sub But_A_Click(sender As Object, e As EventArgs) Handles Btn_A.Click
-        Dim [Do] = CType(sender, Button)
+        Dim btn = CType(sender, Button)
         ' The action runs before the dialog closes; if it throws, the dialog stays open.
-        If [Do].Tag IsNot Nothing Then Invoke(CType([Do].Tag, System.Delegate))
+        If btn.Tag IsNot Nothing Then Invoke(CType(btn.Tag, System.Delegate))
         Me.DialogResult = Form.DialogResult.A
         Me.Close()
     End Sub
 
     Private Sub But_B_Click(sender As Object, e As EventArgs) Handles Btn_B.Click
-        Dim [Do] = CType(sender, Button)
-        If [Do].Tag IsNot Nothing Then Invoke(CType([Do].Tag, System.Delegate))
+        Dim btn = CType(sender, Button)
+        If btn.Tag IsNot Nothing Then Invoke(CType(btn.Tag, System.Delegate))
         Me.DialogResult = Form.DialogResult.B
         Me.Close()
     End Sub

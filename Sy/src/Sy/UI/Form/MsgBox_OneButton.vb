@@ -33,8 +33,8 @@ Public Class MsgBox_OneButton
     End Sub
 
     Public Shared Function Show(info As String, btnName As String, Optional Title As String = "提示", Optional Parent As IWin32Window = Nothing, Optional doEvent As Action = Nothing) As DialogResult
-        Using app As New MsgBox_OneButton
-            Return app._Show(info, btnName, Title, Parent, doEvent)
+        Using f As New MsgBox_OneButton
+            Return f._Show(info, btnName, Title, Parent, doEvent)
         End Using
     End Function
 End Class

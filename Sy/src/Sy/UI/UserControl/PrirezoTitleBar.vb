@@ -35,7 +35,7 @@ Public Class PrirezoTitleBar
         End Get
         Set(value As String)
             _Description = value
-            UndateTitle()
+            UpdateTitle()
         End Set
     End Property
 #End Region
@@ -76,7 +76,7 @@ Public Class PrirezoTitleBar
 #End Region
 #Region "私有函数"
 #Region "更新标题显示"
-    Private Sub UndateTitle()
+    Private Sub UpdateTitle()
         ' An empty description shows the name alone, with no separator.
         If _Description.Length = 0 Then
             Lab_Title.Text = _SoftName
@@ -135,12 +135,12 @@ Public Class PrirezoTitleBar
             AddHandler Me.Parent.TextChanged, Sub(Frm As Object, Parent_e As EventArgs)
                                                   Dim ctl As System.Windows.Forms.Control = CType(Frm, System.Windows.Forms.Control)
                                                   _SoftName = ctl.Text
-                                                  UndateTitle()
+                                                  UpdateTitle()
                                               End Sub
             ' The handler only reacts to later changes, so the current caption is copied once
             ' here.
             _SoftName = Me.Parent.Text
-            UndateTitle()
+            UpdateTitle()
         End If
     End Sub
 

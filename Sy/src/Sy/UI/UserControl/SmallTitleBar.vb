@@ -30,7 +30,7 @@ Public Partial Class SmallTitleBar
         End Get
     End Property
     ''' <summary>
-    ''' Description must not be Nothing, because UndateTitle reads its Length.
+    ''' Description must not be Nothing, because UpdateTitle reads its Length.
     ''' </summary>
     Dim _Description As String = "Desc"
     <System.ComponentModel.Browsable(True)>
@@ -41,7 +41,7 @@ Public Partial Class SmallTitleBar
         End Get
         Set(value As String)
             _Description = value
-            UndateTitle()
+            UpdateTitle()
         End Set
     End Property
 
@@ -53,7 +53,7 @@ Public Partial Class SmallTitleBar
             Return Pic_Close
         End Get
     End Property
-    Private Sub UndateTitle()
+    Private Sub UpdateTitle()
 
         ' With Parent Text "Chat" and Description "Online" the title reads "Chat-Online". An empty
         ' description shows the name alone.
@@ -80,10 +80,10 @@ Public Partial Class SmallTitleBar
             Sub(Frm As Object, Parent_e As System.EventArgs)
                 Dim Ctl As System.Windows.Forms.Control = CType(Frm, System.Windows.Forms.Control)
                 _SoftName = Ctl.Text
-                UndateTitle()
+                UpdateTitle()
             End Sub
             _SoftName = Me.Parent.Text
-            UndateTitle()
+            UpdateTitle()
         End If
     End Sub
 

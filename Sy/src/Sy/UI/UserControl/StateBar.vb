@@ -132,14 +132,14 @@ Public Class StateBar
 
 #Region "事件"
 
-    Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles Lab_Left.Click
+    Private Sub Lab_Left_Click(sender As Object, e As EventArgs) Handles Lab_Left.Click
         Dim arg As New CancelEventArgs
         ' Handlers get the clicked label as sender, not the status bar.
         RaiseEvent ClickLeft(sender, arg)
     End Sub
 
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles Lab_Right.Click
+    Private Sub Lab_Right_Click(sender As Object, e As EventArgs) Handles Lab_Right.Click
         Dim arg As New CancelEventArgs
         RaiseEvent ClickRight(sender, arg)
     End Sub

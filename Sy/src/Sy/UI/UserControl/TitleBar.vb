@@ -41,7 +41,7 @@ Partial Public Class TitleBar
         Set(ByVal value As String)
             _Description = value
             ' The label is rebuilt at once, so a new description shows without waiting for Load.
-            UndateTitle()
+            UpdateTitle()
         End Set
     End Property
     ''' <summary>
@@ -70,7 +70,7 @@ Partial Public Class TitleBar
     ''' <summary>
     ''' 更新标题信息
     ''' </summary>
-    Private Sub UndateTitle()
+    Private Sub UpdateTitle()
         ''是否有描述信息
         If _Description.Length = 0 Then
             Me.Lab_Title.Text = _SoftName
@@ -124,11 +124,11 @@ Partial Public Class TitleBar
             AddHandler Me.Parent.TextChanged, Sub(Frm, Parent_e)
                                                   Dim Parent_Form As System.Windows.Forms.Control = Frm
                                                   _SoftName = Parent_Form.Text
-                                                  UndateTitle()
+                                                  UpdateTitle()
                                               End Sub
             ' The handler fires only on changes, so the current text is read once here.
             _SoftName = Me.Parent.Text
-            UndateTitle()
+            UpdateTitle()
         End If
     End Sub
 
