@@ -362,7 +362,7 @@ Public MustInherit Class Abs_SQL
             Dim FieldValue = reader.GetValue(I)
             Dim StrValue As String
             If Not IsDBNull(FieldValue) Then
-                StrValue = reader.GetValue(I).ToString
+                StrValue = FieldValue.ToString
             Else
                 StrValue = Nothing
             End If

@@ -165,12 +165,8 @@ Public Class ControlPanel
     End Sub
 #End Region
     '====================================================================================
-    Private Sub ScrollTo()
-    End Sub
     Private Sub VScrollBar_ValueChanged(sender As Object, e As EventArgs) Handles VScrollBar.ValueChanged
         Me.Adapte()
-    End Sub
-    Private Sub VScrollBar_Scroll(sender As Object, e As ScrollEventArgs) Handles VScrollBar.Scroll
     End Sub
 End Class
 End Namespace

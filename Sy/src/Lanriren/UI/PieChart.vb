@@ -45,7 +45,6 @@ Public Class PieChart
 
     Sub DrawPieChart(ByVal surface As Graphics, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer)
         surface.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        Dim sb As New SolidBrush(Me.BackColor)
 
         SyncLock DataLock
             Dim total_val As Double = 0
@@ -65,7 +64,6 @@ Public Class PieChart
             Next
 
         End SyncLock
-        sb.Dispose()
     End Sub
 
     Private Sub PieChart_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint

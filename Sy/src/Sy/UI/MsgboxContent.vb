@@ -1,16 +1,5 @@
 Namespace Sy.UI
 Public Class MsgboxContent
-    Dim MovBoll As Boolean
-    Dim CurrY, MousY As Integer
-
-    Private Sub Msgbox_Load(sender As Object, e As EventArgs) Handles Me.Load
-
-    End Sub
-
-    Private Sub Mypanel_Paint(sender As Object, e As PaintEventArgs)
-
-    End Sub
-
     ''' <summary>
     ''' Scrolls to the last page so the newest item stays in view.
     ''' </summary>

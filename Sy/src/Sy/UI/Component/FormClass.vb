@@ -92,7 +92,7 @@ Public Class FormClass
         Get
             If _Control Is Nothing Then Return False
             Dim dl As Integer = GetClassLong(_Control.Handle, nIndex)
-            If (dl And dwNewLong) Then Return True Else Return False
+            Return (dl And dwNewLong) <> 0
         End Get
         Set(ByVal v As Boolean)
             If _Control Is Nothing Then Return

@@ -42,7 +42,7 @@ Namespace Sy.UI.Control
                 ' changes unless the mode is None. _Data and the sizes must be set before
                 ' Me.Image, since the Image setter draws the grid from them.
                 Select Case value
-                    Case Control.Expression.Enum_Mode.FaceBook
+                    Case Enum_Mode.FaceBook
                         _Data = {
                             {"😀", "😬", "😁", "😂", "😃", "😄", "😥", "😢", "😪", "😓", "😭", "😵"},
                             {"😅", "😆", "😇", "😉", "😊", "🙂", "😲", "😷", "😴", "💤", "💩", "😈"},
@@ -62,7 +62,7 @@ Namespace Sy.UI.Control
                         _MarginLeft = 0
                         _MarginTop = 0
                         Me.Image = My.Resources.face
-                    Case Control.Expression.Enum_Mode.WeChat
+                    Case Enum_Mode.WeChat
                         _Data = {
                             {"[微笑]", "[撇嘴]", "[色]", "[发呆]", "[得意]", "[流泪]", "[害羞]", "[闭嘴]", "[睡]", "[大哭]", "[尴尬]", "[发怒]", "[调皮]", "[呲牙]", "[惊讶]"},
                             {"[难过]", "[酷]", "[冷汗]", "[抓狂]", "[吐]", "[偷笑]", "[愉快]", "[白眼]", "[傲慢]", "[饥饿]", "[困]", "[惊恐]", "[流汗]", "[憨笑]", "[悠闲]"},
@@ -81,7 +81,7 @@ Namespace Sy.UI.Control
                         Me.Image = My.Resources.wc
                     ' This clears the data but keeps the image and layout. Afterwards Click
                     ' reports an empty string.
-                    Case Control.Expression.Enum_Mode.None
+                    Case Enum_Mode.None
                         Me.Data = Nothing
                 End Select
                 ' The mode is stored last, so the presets above run while the previous mode is
@@ -325,8 +325,6 @@ Namespace Sy.UI.Control
             g.Clear(Color.White)
             g.DrawImage(__Image, 0, 0)
 
-            If GridLine Then
-            End If
             ' In FaceBook mode, cell (2, 1) is outlined at x = 79.6, y = 40, size 39.8 x 40.
             g.DrawRectangle(borderPen, MarginLeft + _CurX * (OneWidth + IntervalWidth), MarginTop + _CurY * (OneHeight + IntervalHeight), OneWidth, OneHeight)
             g.Dispose()
@@ -397,8 +395,7 @@ Namespace Sy.UI.Control
         ''' bitmap from Width and Height.
         ''' </summary>
         Public Sub MyBase_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-            Dim E1 As Expression = CType(sender, Expression)
-            If E1.Visible AndAlso _Image IsNot Nothing Then
+            If Visible AndAlso _Image IsNot Nothing Then
                 Width = _Image.Width
                 Height = _Image.Height
             End If

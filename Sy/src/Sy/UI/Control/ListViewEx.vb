@@ -96,8 +96,7 @@ Namespace Sy.UI.Control
 					' on every side. A 100 x 20 cell gives a 95 x 15 outline at (2, 2) that ends
 					' at 97.
 					rect = New Rectangle(rect.Left + 2, rect.Top + 2, rect.Width - 5, rect.Height - 5)
-					Dim sngProgress = 0.0F
-					sngProgress = Single.Parse(e.SubItem.Text)
+					Dim sngProgress = Single.Parse(e.SubItem.Text)
 					' Values of 1 and above are read as percentages, and values below 1 as
 					' fractions. "50" and "0.5" both mean half, but "1" means 1 %, not full.
 					' Single.Parse follows the current culture.
@@ -418,6 +417,6 @@ Namespace Sy.UI.Control
 		''' 0x1000 + 147 = 0x1093.
 		''' </summary>
 		Const LVM_SETGROUPINFO As Integer = (LVM_FIRST + 147)
-		Const WM_LBUTTONUP As Integer = (CInt(&H202))
+		Const WM_LBUTTONUP As Integer = &H202
 	End Class
 End Namespace

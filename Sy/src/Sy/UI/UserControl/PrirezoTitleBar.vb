@@ -129,7 +129,6 @@ Public Class PrirezoTitleBar
 #End Region
 #Region "标题栏事件"
     Private Sub Title_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim Tval = Logo
         If Me.Parent IsNot Nothing Then
             ' Keeps the shown name in step with the parent's caption whenever it changes.
             AddHandler Me.Parent.TextChanged, Sub(Frm As Object, Parent_e As EventArgs)
