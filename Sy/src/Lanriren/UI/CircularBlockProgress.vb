@@ -13,10 +13,10 @@ Partial Public Class CircularBlockProgress
             ' not alter it.
             Dim res As New List(Of Block)
             For Each B As Block In value
-                Dim b_BK = B.Clone
-                b_BK.Value /= 2
-                b_BK.Color = Me.BackColor
-                res.AddRange({B, b_BK})
+                Dim Gap = B.Clone
+                Gap.Value /= 2
+                Gap.Color = Me.BackColor
+                res.AddRange({B, Gap})
             Next
 
 

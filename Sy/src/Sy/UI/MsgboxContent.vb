@@ -20,8 +20,8 @@ Public Class MsgboxContent
     End Sub
 
     Private Sub Mypanel_ControlAdded_SetWidth(sender As Object, e As ControlEventArgs) Handles Mypanel.ControlAdded
-        Dim sd As INF_Width = e.Control
-        sd.SetWidth(Me.Width - 108)
+        Dim Bubble As INF_Width = e.Control
+        Bubble.SetWidth(Me.Width - 108)
 
     End Sub
 End Class

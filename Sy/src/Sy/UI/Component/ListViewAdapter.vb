@@ -124,20 +124,20 @@ Public Class ListViewAdapter
     Private Sub SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MListView.SelectedIndexChanged
         ' True only for exactly one selected item. Zero or several selected items disable these
         ' buttons.
-        Dim Bool As Boolean = Me.ListView.SelectedItems.Count = 1
-        SetAttr(Me.Button_Edit, Bool)
-        SetAttr(Me.Button_SelectOne_A, Bool)
-        SetAttr(Me.Button_SelectOne_B, Bool)
-        SetAttr(Me.Button_SelectOne_C, Bool)
+        Dim Enable As Boolean = Me.ListView.SelectedItems.Count = 1
+        SetAttr(Me.Button_Edit, Enable)
+        SetAttr(Me.Button_SelectOne_A, Enable)
+        SetAttr(Me.Button_SelectOne_B, Enable)
+        SetAttr(Me.Button_SelectOne_C, Enable)
     End Sub
 
     Private Sub ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles MListView.ItemChecked
         ' One or more checked items enable the check-based buttons.
-        Dim Bool As Boolean = Me.ListView.CheckedItems.Count > 0
-        SetAttr(Me.Button_Delete, Bool)
-        SetAttr(Me.Button_CheckSome_A, Bool)
-        SetAttr(Me.Button_CheckSome_B, Bool)
-        SetAttr(Me.Button_CheckSome_C, Bool)
+        Dim Enable As Boolean = Me.ListView.CheckedItems.Count > 0
+        SetAttr(Me.Button_Delete, Enable)
+        SetAttr(Me.Button_CheckSome_A, Enable)
+        SetAttr(Me.Button_CheckSome_B, Enable)
+        SetAttr(Me.Button_CheckSome_C, Enable)
     End Sub
 #End Region
 #Region " 方法 "
@@ -149,11 +149,11 @@ Public Class ListViewAdapter
     Public Sub Adapte()
         SelectedIndexChanged(Nothing, Nothing)
         ItemChecked(Nothing, Nothing)
-        Dim Bool As Boolean = Me.ListView.Items.Count > 0
-        SetAttr(Me.Button_DeleteAll, Bool)
-        SetAttr(Me.Button_HaveItem_A, Bool)
-        SetAttr(Me.Button_HaveItem_B, Bool)
-        SetAttr(Me.Button_HaveItem_C, Bool)
+        Dim Enable As Boolean = Me.ListView.Items.Count > 0
+        SetAttr(Me.Button_DeleteAll, Enable)
+        SetAttr(Me.Button_HaveItem_A, Enable)
+        SetAttr(Me.Button_HaveItem_B, Enable)
+        SetAttr(Me.Button_HaveItem_C, Enable)
     End Sub
 #End Region
 #End Region
@@ -170,15 +170,15 @@ Public Class ListViewAdapter
     End Property
     Private Sub CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MAllCheckBox.CheckedChanged
         ' Only the assigned checkbox's CheckedChanged is handled, so sender is that checkbox.
-        Dim lkbox As CheckBox = DirectCast(sender, CheckBox)
-        Dim lc As Boolean = lkbox.Checked
+        Dim AllBox As CheckBox = DirectCast(sender, CheckBox)
+        Dim IsChecked As Boolean = AllBox.Checked
 
         ' Each Checked assignment raises ItemChecked, which re-evaluates the check-based buttons
         ' once per item. They end in the state for the final check count. An empty list changes
         ' nothing.
         Me.ListView.SuspendLayout()
         For i As Integer = 0 To Me.ListView.Items.Count - 1
-            Me.ListView.Items(i).Checked = lc
+            Me.ListView.Items(i).Checked = IsChecked
         Next
         Me.ListView.ResumeLayout()
     End Sub
