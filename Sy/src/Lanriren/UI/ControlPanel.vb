@@ -12,7 +12,6 @@ Public Class ControlPanel
     Private Property Data As New List(Of Object)
     Private ArrayControl As System.Windows.Forms.Control()
     Private LastIndex As Integer
-    Private LastTop As Integer
     Private CurItor As Integer = 0 '当前递增
     Private VisibleCount As Integer = 0 '当前可见数
 #End Region
@@ -77,7 +76,7 @@ Public Class ControlPanel
             Me.LastIndex = CurIndex
         Else
             '赋值数据设置显示隐藏
-            Me.LastTop = 0
+            Dim LastTop As Integer = 0
             '数据 : 控件段
             '2 : 0 1
             '3 : 0 1 2
@@ -90,8 +89,8 @@ Public Class ControlPanel
                     If CurData.Equals(CurControl.Tag) = False Then
                         Me.SetData(CurControl, CurData)
                     End If
-                    CurControl.Top = Me.LastTop
-                    Me.LastTop += Me.SubHeight
+                    CurControl.Top = LastTop
+                    LastTop += Me.SubHeight
                     CurControl.Visible = True
                 Else
                     CurControl.Visible = False

@@ -25,9 +25,9 @@ Public Class Frm_ImageView
     Public Overloads Sub Show(ByVal Owner As IWin32Window, ByVal image As Image)
         Me.image = image
         Me.OwnerForm = Owner
-        ShowAtImageSize(Me, EventArgs.Empty)
+        ShowAtImageSize()
     End Sub
-    Private Sub ShowAtImageSize(sender As Object, e As EventArgs)
+    Private Sub ShowAtImageSize()
         Myimg.Image = Me.image
         ' Mono sizes an auto-size picture box only when its parent lays out.
         Panel1.PerformLayout()
